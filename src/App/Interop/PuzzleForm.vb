@@ -1,0 +1,545 @@
+Imports System.IO
+Imports System.Data.SqlServerCe
+Imports System.Drawing.Imaging
+Imports System.Runtime.InteropServices
+Imports Microsoft.WindowsCE.Forms
+
+Namespace App.Interop
+Partial Public Class PuzzleForm
+    Inherits System.Windows.Forms.Form
+
+    Const intRatingBarWidth As Integer = 105
+    Dim strPortNumberFromRegistry As String = ""
+    Dim strCommandLine As String = ""
+    Dim strMixValueFromRegistry As String = ""
+    Dim strApplicationPath As String = ""
+    Dim blnRunningForTheFirstTime As Boolean
+    Dim br_DarkDarkRed As New SolidBrush(Color.FromArgb(252, 88, 66))
+    Dim br_DarkRed As New SolidBrush(Color.FromArgb(252, 161, 100))
+    Dim strThermometerGreen As String = "Thermometer Green = "
+    Dim strThermometerRed As String = "Thermometer Red = "
+    Dim br_ThermometerGreen As New SolidBrush(Color.FromArgb(250, 248, 98))
+    Dim br_ThermometerRed As New SolidBrush(Color.FromArgb(142, 248, 95))
+    Dim br_PausedBackground As New SolidBrush(Color.FromArgb(57, 54, 200))
+    Dim br_DarkGrey As New SolidBrush(Color.FromArgb(170, 170, 170))
+    Dim fntSize9Bold As New Font("Comic Sans MS", 9, FontStyle.Bold)
+    Dim br_Black As New SolidBrush(Color.Black)
+    Dim sqlconnSu As SqlCeConnection
+    Dim intCon As Integer
+    ''' <summary>
+    ''' Field initializers run after MyBase.New and before InitializeComponent, so this is set
+    ''' before any control exists.
+    ''' </summary>
+    Dim ass As Reflection.Assembly = Reflection.Assembly.GetExecutingAssembly()
+    Dim imgSr As IO.Stream
+    Dim abc As System.Drawing.SizeF
+    Dim strPuzzleTypeHeldInRegistry As String = ""
+    Dim strGridStyleHeldInRegistry As String = ""
+    Dim br_Thermometer As New SolidBrush(Color.White)
+    Dim p_thermometer As New Pen(Color.White)
+    Dim br_WhiteMarking As New SolidBrush(Color.Gray)
+    Dim bm_Thermometer As Bitmap
+    Dim bm_ThermometerBuffer As Bitmap
+    Dim strThermometerTotalePossiblePoints1000000 As String = "Total Point = "
+    Dim strThermometerGiveUp320000 As String = "Points/PuzzleTypes = "
+    Dim br_PointsRed As New SolidBrush(Color.FromArgb(215, 0, 0))
+    Dim br_PointsBlue As New SolidBrush(Color.FromArgb(0, 0, 215))
+    Dim br_EasyPuzzlesNotSolved As New SolidBrush(Color.Black)
+    Dim br_EasyPuzzlesSolved As New SolidBrush(Color.Black)
+    Dim br_GridBorder As New SolidBrush(Color.FromArgb(100, 100, 100))
+    Dim pen_GridBorder As New Pen(Color.FromArgb(100, 100, 100))
+    Dim str_mnuOptions As String = "Message Setup"
+    Dim str_frmMain_TimeLabelHintCount As String = "Time = "
+    Dim str_PleaseWait_Conse1Time_Fetching As String = "Please waite"
+    Dim str_PleaseWait_Conse2Time_Fetching As String = "... fetching up to one million puzzles."
+    Dim p_BlackLine As New Pen(Color.Black)
+    ''' <summary>
+    ''' Set at run time.
+    ''' </summary>
+    Dim dblTotalePossiblePoints As Double
+    ''' <summary>
+    ''' Each difficulty is worth four times the one below it: 5000, 20000, 80000, 320000. One puzzle
+    ''' of every level adds up to 425000 points.
+    ''' </summary>
+    Const dblEasyPointPuzzel As Double = 5000
+    Const dblMediumPointPuzzel As Double = 20000
+    Const dblHardPointPuzzel As Double = 80000
+    Const dblVeryHardPointPuzzel As Double = 320000
+    ''' <summary>
+    ''' Point totals are measured against this figure. For example, 80000 points is a proportion of
+    ''' 0.08.
+    ''' </summary>
+    Const dblOneMillionPoints As Double = 1000000
+    Dim intScoreEasyPuzzles As Integer
+    Dim intScoreMediumPuzzles As Integer
+    Dim dblThermometerPoints As Double
+    Dim strPuzzleType As String
+    Dim intPuzzelTypeSlection As Integer
+    Dim intTimeBeenPaused As Integer
+    Dim bln_SolvedAllCells As Boolean
+    ''' <summary>
+    ''' Held as a fraction of 1, not as a 0 to 100 figure.
+    ''' </summary>
+    Dim dblPercentageDifficulty As Double 'decimal %
+    Dim intMax2Chosen As Integer
+    Dim g_Dimension As Graphics
+    Dim bm_easy As Bitmap
+    Dim bm_medium As Bitmap
+    Dim bm_hard As Bitmap
+    Dim bm_vhard As Bitmap
+    Dim intFrom As Integer
+    Dim intResult As Integer
+    Dim intTotalRundomChoice As Integer
+    Dim intFirstTime As Integer
+    ''' <summary>
+    ''' Cell coordinates start at 1, matching the 1-based use of the grid arrays.
+    ''' </summary>
+    Dim intCellX As Integer = 1
+    Dim intCellY As Integer = 1
+    Dim bm_BigX As Bitmap
+    Dim bm_Blank As Bitmap
+    Dim intPartPauseCode As Integer
+    Dim intTotalePauseCode As Integer
+    Dim intPauseCodes As Integer
+    Dim bm_Bomb As Bitmap
+    Dim bm_2Black As Bitmap
+    ''' <summary>
+    ''' Indexes 0 to 9 give ten bitmaps, one slot more than the digits 1 to 9.
+    ''' </summary>
+    Dim bm_Numbers(9) As Bitmap
+    Dim bm_FirstTime As Bitmap
+    ''' <summary>
+    ''' Starts at 1 rather than 0.
+    ''' </summary>
+    Dim intPreset As Integer = 1
+    Dim dblThermometerTime As Double
+    Dim dblThermometerHintCount As Double
+    ''' <summary>
+    ''' Together with dtTimeHasBeenPaused and dtTimeResumed, this lets the paused span be left out
+    ''' of the elapsed time.
+    ''' </summary>
+    Dim dtTimeStarted As Date
+    Dim dtTimeHasBeenPaused As Date
+    Dim dtTimeResumed As Date
+    Dim intHintToUseIfSolvingOverFlows As Integer
+    Dim intYourInt As Integer
+    ''' <summary>
+    ''' Starts at 8.
+    ''' </summary>
+    Dim intTriesLeft As Integer = 8
+    ''' <summary>
+    ''' VB bounds are upper limits, so each dimension runs 0 to 9. That leaves room for 1-based row
+    ''' and column indexes 1 to 9.
+    ''' </summary>
+    Dim btInitialGridPosition(9, 9) As Integer 'recorded the initial puzzle numbers
+    ''' <summary>
+    ''' Byte elements hold only 0 to 255. Storing a value outside that range throws
+    ''' OverflowException. With three dimensions of 0 to 9, this array holds 1000 entries.
+    ''' </summary>
+    Dim btCurrentPosition(9, 9, 9) As Byte 'records the current positions of the grid
+    Dim strHintClickOrSolveIt As String = ""
+    Dim bt_PresetListOfPossibleOptionValues(9, 9) As Byte
+    Dim intGridSetGridList(9, 9) As Integer
+    ''' <summary>
+    ''' This is Byte like btCurrentPosition, so the same 0 to 255 limit applies. Values copied in
+    ''' from the Integer array btInitialGridPosition must fit that range.
+    ''' </summary>
+    Dim btCorrectAnswer(9, 9) As Byte
+    Dim strPuzzleNumberAndPosition As String
+    Dim strNewPresetNumberAndPosition As String
+    Dim strPresetNumberAndPosition As String
+    Dim strMultipleSolutionNumberAndPosition As String
+    Dim intNodes2TunsThroughLoopForSingleSolution As Integer
+    Dim intNodes2TunsThroughLoopForDoubleSolution As Integer
+    Dim intPosition As Integer
+    Dim strExportCommaDelimateText As String = ""
+    Dim strExportCommaDelimateTextUnsolved As String = ""
+    Dim strExportCommaDelimateTextSolved As String = ""
+    Dim intDimentionAX As Integer
+    Dim intDimentionAY As Integer
+    Dim intDimentionAZ As Integer
+    Dim intCounter As Integer
+    Dim strPuzzleLableHeldInRegistry As String
+    Dim fntSize14Bold As New Font("", 14, FontStyle.Bold)
+    Dim bln_TimeForcedToStart As Boolean
+    ''' <summary>
+    ''' 0.01745 is about pi/180, the radians in one degree. Multiply a degree count by it before
+    ''' passing it to Math.Sin or Math.Cos. For example, 90 * 0.01745 = 1.5705, close to pi/2.
+    ''' </summary>
+    Const dblOnehundredDegrees As Double = 0.01745
+    Dim intHypotenuseThermoterSolvedPuzzles As Double
+    Dim intThermometerStartX As Integer
+    Dim intThermometerStartY As Integer
+    Dim intThermometerEndX As Integer
+    Dim intThermometerEndY As Integer
+    Dim intThermometerYadjust As Integer
+    Dim intThermometerWidth As Integer
+    Dim g_GraphicsFromBitmap As Graphics
+    Dim bm_BitmapFromGraphics As Bitmap
+    ''' <summary>
+    ''' A Structure, so it is copied on assignment. Changes made to a copy do not reach this field.
+    ''' </summary>
+    Dim fac_Factor As CellInfo
+    ''' <summary>
+    ''' The bound is declared without a size, so the array is Nothing until ReDim. Reading Length or
+    ''' an element before then throws NullReferenceException. The same applies to lev1 to lev3, the
+    ''' (,) and (,,) string and integer lists, SplitText and worstscore.
+    ''' </summary>
+    Dim ScoreRecords() As ScoreRecord
+    Dim dblConversionFactor As Double
+    Dim bln_ThermometerHice As Boolean
+    ''' <summary>
+    ''' These defaults apply until a setting is read and applied over them.
+    ''' </summary>
+    Dim intSelectedGridStyle As Integer = 8
+    Dim intDimentionBX As Integer
+    Dim intDimentionBY As Integer
+    Dim intDimentionBZ As Integer
+    Dim intRowAMinus1 As Integer
+    Dim intselectedDimentionAX As Integer = 1
+    Dim intselectedDimentionAY As Integer = 1
+    Dim intselectedDimentionAZ As Integer = 1
+    Dim intTempCellx As Integer = 1
+    Dim intTempCellY As Integer = 1
+    Dim bln_NumbersInsteadOfCodes As Boolean
+    Dim i As Object
+    Dim strWorstScore As String
+    Dim worstscore As String()
+    Dim str_frmMain_HighScore As String = "Ten Best All Time"
+    Dim str_mnuSolveIt As String = "In Development"
+    Dim str_frmMain_RecordOfWorstTenTimesAnd10TimesWhichArereSolved As String = "Record Of Worst And Best Times"
+    Dim fntSize12 As New Font("", 12, FontStyle.Regular)
+    Dim bln_VeryHard As Boolean
+    Dim pen_Highlight1 As New Pen(Color.FromArgb(225, 0, 0))
+    Dim pen_Black As New Pen(Color.FromArgb(0, 0, 0))
+    Dim pen_Highlight2 As New Pen(Color.FromArgb(225, 0, 0))
+    Dim pen_Highlight3 As New Pen(Color.FromArgb(225, 0, 0))
+    Dim pen_Highlight4 As New Pen(Color.FromArgb(225, 0, 0))
+    Dim pen_Highlight5 As New Pen(Color.FromArgb(225, 0, 0))
+    Dim intHighlightStyle As Integer = 1
+    Dim pen_Blue As New Pen(Color.Blue)
+    Dim pen_LightSteelBlue As New Pen(Color.LightSteelBlue)
+    Dim clrBackground As Color
+    Dim clrForeground As Color
+    Dim str_mnuVeryHard As String = "Very Hard"
+    Dim str_mnuHard As String = "Hard"
+    Dim str_RegularlyUsedNounsColorBrailFurnitureHatBootGloveDeviceVery As String = "Color Braille Hammer Hat Boot Glove Device Dice"
+    Dim clrStyle1 As Color
+    Dim clrStyle2 As Color
+    Dim clrStyle3 As Color
+    Dim clrStyle4 As Color
+    Dim clrStyle5 As Color
+    Dim clrStyle6 As Color
+    Dim clrStyle7 As Color
+    Dim clrStyle8 As Color
+    Dim str_Baby As String = "Baby"
+    Dim intTemp As Integer
+    Dim intTemp1 As Integer
+    Dim intTemp2 As Integer
+    Dim bm_TransformImage As Bitmap
+    Dim bm_Diet2Holder As Bitmap
+    Dim bm_Background As Bitmap
+    Dim g_Graphics As Graphics
+    Dim gr_buffer As Graphics
+    Dim bm_buffer As Bitmap
+    Dim intSelectedTransform As Integer = 7
+    ''' <summary>
+    ''' Sound starts off until a setting turns it on.
+    ''' </summary>
+    Dim bln_SoundOnOrOff As Boolean = False
+    Dim Br_Diet1 As New SolidBrush(Color.Yellow)
+    Dim Br_Diet2 As New SolidBrush(Color.Yellow)
+    Dim Br_Diet3 As New SolidBrush(Color.Black)
+    Dim Br_Diet4 As New SolidBrush(Color.Black)
+    Dim br_Numbers As New SolidBrush(Color.Black)
+    Dim br_LightGray As New SolidBrush(Color.LightGray)
+    Dim br_Gray As New SolidBrush(Color.Gray)
+    Dim intFontScale As Integer = 4
+    Dim pen_Gray As New Pen(Color.Gray)
+    Dim bln_timHideMenuTopPart As Boolean
+    Dim intMenuHeight As Integer = 26
+    Dim intClickCount As Integer
+    Dim lev1() As String
+    Dim lev2() As String
+    Dim lev3() As String
+    Dim strTime As String
+    Dim intSplit As Integer
+    Dim str_ThermometerActualTimeAtBestWorstLable As String = "-- Best and Worst Time Taken ---"
+    Dim strHighLightHeldInRegistry As String
+    Dim str_BackGroundColourHeldInRegistery As String
+    Dim strTransformHeldInRegistry As String
+    Dim intOwnerShip As Integer
+    Dim bln_Diode As Boolean
+    Dim bln_BackGroundColour As Boolean
+    ''' <summary>
+    ''' Fixed award for each puzzle type.
+    ''' </summary>
+    Const intPointsGivenPerPuzzleType As Integer = 50
+    Dim intRow As Integer
+    Dim intCollum As Integer
+    Dim intRowCurrentMinus1 As Integer
+    Dim intCurrentRow As Integer
+    Dim intNextY As Integer
+    Dim intYaxis As Integer
+    Dim intTemp3 As Integer
+    Dim intTemp4 As Integer
+    Dim intTemp5 As Integer
+    Dim intTemp6 As Integer
+    Dim intTemp7 As Integer
+    Dim intAbove As Integer
+    Dim intTemp9 As Integer
+    Dim intTemp8 As Integer = 2
+    Dim strDefaultPuzzleHolderList(,) As String
+    Dim strHintList(,) As String
+    Dim intNoteTime As Integer = 0
+    Dim intTimerTime As Integer
+    Dim intMarkerList(,) As Integer
+    Dim intNumberOfInputTimers As Integer
+    ''' <summary>
+    ''' This is intGridSize squared, 9 * 9 = 81. Change both together.
+    ''' </summary>
+    Dim intNumberOfCells As Integer = 81
+    Dim SplitText As String()
+    Dim SplitText2 As String()
+    Dim SplitText3 As String()
+    Dim intMarkerListWhichNumber() As Integer
+    Dim intFirstIdleTimer As Integer
+    Dim strCellMarking(,,) As String
+    Dim strSolvedTimesResultList(,) As String
+    Dim strSolvedTimesTimeList(,) As String
+    Dim strUnsolvedTimesResultList(,) As String
+    ''' <summary>
+    ''' A digit's position in this string is one less than its value, for example "5" is at index 4.
+    ''' </summary>
+    Const strDigits As String = "123456789"
+    Dim str_WorstTimeHeldInRegistry As String = "Worst Time Held In Registry   ="
+    Dim strEasyPuzzlesSolved As String
+    Dim strTextTimer As String
+    Dim strImageTimer As String
+    Dim strPuzzleNumberAndPositionMediumToUse As String
+    Dim strCurrentGridRefreshTime As String
+    Dim intGridSize As Integer = 9
+    Dim dblFontScale As Double
+    Dim dblProportionOfOneMillion As Double
+    Dim dblPointsPerMinute As Double
+    Dim Pen1 As New Pen(Color.FromArgb(60, 60, 60))
+    Dim Pen2 As New Pen(Color.FromArgb(100, 100, 100))
+    Dim Pen3 As New Pen(Color.FromArgb(140, 140, 140))
+    Dim Pen4 As New Pen(Color.FromArgb(180, 180, 180))
+    Dim str_frmMain_mnuColorCodeGameScore As String = "Color Code Game Score"
+    Dim bln_AutoCheck As Boolean
+    Dim str_frmMain_mnuSounds As String = "Play Sounds"
+    Dim str_mnuHideMenuTitles As String = "Hide Menu Titles"
+    Dim str_mnuRevealMenuTitles As String = "Reveal Menu Titles"
+    Dim str_mnuTransformSound As String = "Transform Sound"
+    Dim Br_D1 As New SolidBrush(Color.White)
+    Dim Br_D2 As New SolidBrush(Color.White)
+    Dim Br_D3 As New SolidBrush(Color.White)
+    Dim Br_D4 As New SolidBrush(Color.White)
+    Dim str_mnuChangeGridStyle As String = "Change Grid Style"
+    Dim bln_IsOrIsNotRegistered As Boolean
+    ''' <summary>
+    ''' Until assigned, every Boolean here is False, every number 0 and Tag is Nothing.
+    ''' </summary>
+    Dim fac_complete As GameOptions
+    ''' <summary>
+    ''' New TextStyle leaves Font as Nothing. Set it before passing the style to any drawing call,
+    ''' which would fail on a null font.
+    ''' </summary>
+    Dim txtStyle As TextStyle = New TextStyle
+
+    ''' <summary>
+    ''' The security, environment, directory, start-info and process-info arguments are raw
+    ''' pointers. Callers pass IntPtr.Zero or memory they allocate and free themselves.
+    ''' </summary>
+    Public Declare Ansi Function CreateProcess Lib "Coredll" (ByVal pszImageName As String, ByVal pszCmdLine As String, ByVal psaProcess As IntPtr, ByVal psaThread As IntPtr, ByVal fInheritHandles As Boolean, ByVal fdwCreate As Integer, ByVal pvEnvironment As IntPtr, ByVal pszCurDir As IntPtr, ByVal psiStartInfo As IntPtr, ByVal pProcInfo As IntPtr) As Integer
+
+    Public Declare Ansi Function KernelIoControl Lib "Coredll" (ByVal dwIoControlCode As Integer, ByVal lpInBuf As IntPtr, ByVal nInBufSize As Integer, ByVal lpOutBuf As IntPtr, ByVal nOutBufSize As Integer, ByRef lpBytesReturned As Integer) As Integer
+
+    ''' <summary>
+    ''' The empty body never runs. DllImport sends every call to the export in coredll.dll.
+    ''' </summary>
+    <DllImport("coredll.dll", EntryPoint:="SetCleanRebootFlag", SetLastError:=True)> _
+    Public Shared Sub SetCleanRebootFlag()
+    End Sub
+
+    ''' <summary>
+    ''' This is a second overload of KernelIoControl. It differs from the Declare above only in
+    ''' taking the output buffer as a Byte array instead of an IntPtr, so the type of the fourth
+    ''' argument picks the overload. The array is passed as a pointer to its first element, and
+    ''' nOutBufSize should not exceed its Length.
+    ''' </summary>
+    <DllImport("coredll.dll", EntryPoint:="KernelIoControl")> _
+    Public Shared Function KernelIoControl(ByVal dwIoControlCode As Integer, ByVal lpInBuf As IntPtr, ByVal nInBufSize As Integer, ByVal buf As Byte(), ByVal nOutBufSize As Integer, ByRef lpBytesReturned As Integer) As Integer
+    End Function
+
+    ''' <summary>
+    ''' Order matters: base constructor, then the designer controls, then event wiring.
+    ''' </summary>
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+        AddHandler Me.Load, AddressOf PuzzleForm_Load
+        ' Handlers are attached here instead of through Handles clauses. Adding a Handles clause
+        ' for any of these events would make its handler run twice per event. This block must stay
+        ' after InitializeComponent: the controls are Nothing before it, and AddHandler on them
+        ' would throw.
+        AddHandler Me.Activated, AddressOf PuzzleForm_Activated
+        AddHandler Me.Deactivate, AddressOf PuzzleForm_Deactivate
+        AddHandler mnuSolveIt.Click, AddressOf mnuSolveIt_Click
+        AddHandler picSuDokuGrid.MouseDown, AddressOf picSuDokuGrid_MouseDown
+        AddHandler mnuAbout.Click, AddressOf mnuAbout_Click
+        AddHandler mnuCredits.Click, AddressOf mnuCredits_Click
+        AddHandler HelpMenuItem.Click, AddressOf HelpMenuItem_Click
+        AddHandler mnuRegister.Click, AddressOf mnuRegister_Click
+        AddHandler mnuOtherTitles.Click, AddressOf mnuOtherTitles_Click
+        AddHandler mnuTools.Click, AddressOf mnuTools_Click
+        AddHandler mnuTools.Popup, AddressOf mnuTools_Popup
+        AddHandler txtRegistrationCode.GotFocus, AddressOf txtRegistrationCode_GotFocus
+        AddHandler btnRegisterOK.Click, AddressOf btnRegisterOK_Click
+        AddHandler timRandom.Tick, AddressOf timRandom_Tick
+        AddHandler ToolBar1.ButtonClick, AddressOf ToolBar1_ButtonClick
+        AddHandler mnuSoundsOnOrOff.Click, AddressOf mnuSoundsOnOrOff_Click
+        AddHandler timRefreshGrid.Tick, AddressOf timRefreshGrid_Tick
+        AddHandler mnuStyle1.Click, AddressOf mnuStyle1_Click
+        AddHandler mnuStyle2.Click, AddressOf mnuStyle2_Click
+        AddHandler mnuStyle3.Click, AddressOf mnuStyle3_Click
+        AddHandler mnuStyle4.Click, AddressOf mnuStyle4_Click
+        AddHandler mnuStyle5.Click, AddressOf mnuStyle5_Click
+        AddHandler mnuStyle6.Click, AddressOf mnuStyle6_Click
+        AddHandler mnuStyle7.Click, AddressOf mnuStyle7_Click
+        AddHandler mnuStyle8.Click, AddressOf mnuStyle8_Click
+        AddHandler mnuStyle9.Click, AddressOf mnuStyle9_Click
+        AddHandler mnuShowTimer.Click, AddressOf mnuShowTimer_Click
+        AddHandler picInfo.MouseDown, AddressOf picInfo_MouseDown
+        AddHandler mnuNEW.Click, AddressOf mnuNEW_Click
+        AddHandler mnuShowScoreAndRating.Click, AddressOf mnuShowScoreAndRating_Click
+        AddHandler picBigPause.Click, AddressOf picBigPause_Click
+        AddHandler timSnore.Tick, AddressOf timSnore_Tick
+        AddHandler mnuEasy.Click, AddressOf mnuEasy_Click
+        AddHandler mnuMedium.Click, AddressOf mnuMedium_Click
+        AddHandler mnuSuDokuMaster.Click, AddressOf mnuSuDokuMaster_Click
+        AddHandler mnuEnterNewSuDoku.Click, AddressOf mnuEnterNewSuDoku_Click
+        AddHandler mnuStyle10.Click, AddressOf mnuStyle10_Click
+        AddHandler mnuStyle11.Click, AddressOf mnuStyle11_Click
+        AddHandler mnuStyle12.Click, AddressOf mnuStyle12_Click
+        AddHandler mnuStartupSound.Click, AddressOf mnuStartupSound_Click
+        AddHandler mnuCloseSound.Click, AddressOf mnuCloseSound_Click
+        AddHandler mnuTransformSound.Click, AddressOf mnuTransformSound_Click
+        AddHandler mnuGridClickSound.Click, AddressOf mnuGridClickSound_Click
+        AddHandler mnuHintSound.Click, AddressOf mnuHintSound_Click
+        AddHandler mnuUndoSound.Click, AddressOf mnuUndoSound_Click
+        AddHandler picNavigation.Click, AddressOf picNavigation_Click
+        AddHandler mnuExportTextFile.Click, AddressOf mnuExportTextFile_Click
+        AddHandler mnuExitSudoku.Click, AddressOf mnuExitSudoku_Click
+        AddHandler mnuHelpMain.Click, AddressOf mnuHelpMain_Click
+        AddHandler mnuHelpMain.Popup, AddressOf mnuHelpMain_Popup
+        AddHandler mnuSimple.Click, AddressOf mnuSimple_Click
+        AddHandler mnuVeryHard.Click, AddressOf mnuVeryHard_Click
+        AddHandler mnuHard.Click, AddressOf mnuHard_Click
+        AddHandler mnuColorCodeGameScore.Click, AddressOf mnuColorCodeGameScore_Click
+        AddHandler picTransforms.MouseDown, AddressOf picTransforms_MouseDown
+        AddHandler btnEnterOwnOk.Click, AddressOf btnEnterOwnOk_Click
+        AddHandler btnEnterOwnCancel.Click, AddressOf btnEnterOwnCancel_Click
+        AddHandler timHighlight.Tick, AddressOf timHighlight_Tick
+        AddHandler picNewKeypad.MouseDown, AddressOf picNewKeypad_MouseDown
+        AddHandler mnuStyle13.Click, AddressOf mnuStyle13_Click
+        AddHandler timSolvedIt.Tick, AddressOf timSolvedIt_Tick
+        AddHandler cmContextMenu.Popup, AddressOf cmContextMenu_Popup
+        AddHandler mnuTapNHold.Click, AddressOf mnuTapNHold_Click
+        AddHandler Button1.Click, AddressOf Button1_Click
+        AddHandler mnuStyle14.Click, AddressOf mnuStyle14_Click
+    End Sub
+
+#Region " Structures "
+
+    ''' <summary>
+    ''' Value type holding one cell's row, column, value and note. Assignment and ByVal passing copy
+    ''' all four fields.
+    ''' </summary>
+    Public Structure CellInfo
+        Public Row As Integer
+        Public Column As Integer
+        Public Value As String
+        Public Note As String
+    End Structure
+
+    ''' <summary>
+    ''' Value type for one score entry. Strings default to Nothing and Time to 0 until set, so code
+    ''' reading an unfilled record must allow for Nothing.
+    ''' </summary>
+    Public Structure ScoreRecord
+        Public Name As String
+        Public Category As String
+        Public Level As String
+        Public Solution As String
+        Public Puzzle As String
+        Public Givens As String
+        Public Time As Double
+        Public Hint1 As String
+        Public Hint2 As String
+        Public Hint3 As String
+        Public Hint4 As String
+        Public Hint5 As String
+        Public Hint6 As String
+        Public Hint7 As String
+        Public Hint8 As String
+        Public Hint9 As String
+    End Structure
+
+    ''' <summary>
+    ''' Value type grouping display, sound and input settings. Because it is copied on assignment,
+    ''' read-modify-write code has to store the changed copy back to fac_complete.
+    ''' </summary>
+    Public Structure GameOptions
+        Public SoundsEnabled As Boolean
+        Public ShowHints As Boolean
+        Public ShowTimer As Boolean
+        Public ShowScore As Boolean
+        Public TransformSpeed As Double
+        Public FadeSpeed As Double
+        Public PulseSpeed As Double
+        Public GlowSpeed As Double
+        Public ZoomLevel As Double
+        Public OffsetX As Double
+        Public OffsetY As Double
+        Public AutoNotes As Boolean
+        Public ConfirmExit As Boolean
+        Public LargeText As Boolean
+        Public UndoLimit As Integer
+        Public ShowGrid As Boolean
+        Public ShowCandidates As Boolean
+        Public HighlightErrors As Boolean
+        Public TapAndHold As Boolean
+        Public StartupSound As Boolean
+        Public CloseSound As Boolean
+        Public GridSound As Boolean
+        Public HintSound As Boolean
+        Public UndoSound As Boolean
+        Public MoveSound As Boolean
+        Public ErrorSound As Boolean
+        Public VictorySound As Boolean
+        Public MusicEnabled As Boolean
+        Public KeepOnTop As Boolean
+        Public Fullscreen As Boolean
+        Public Tag As Object
+    End Structure
+
+    ''' <summary>
+    ''' Font is a reference inside a value type. Copies of a TextStyle share the same Font object,
+    ''' so disposing it through one copy affects all of them.
+    ''' </summary>
+    Public Structure TextStyle
+        Public Font As System.Drawing.Font
+        Public Width As Integer
+        Public LineSpacing As Integer
+    End Structure
+
+#End Region
+
+End Class
+End Namespace
