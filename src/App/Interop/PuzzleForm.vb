@@ -455,6 +455,438 @@ Partial Public Class PuzzleForm
         AddHandler mnuStyle14.Click, AddressOf mnuStyle14_Click
     End Sub
 
+#Region " Game "
+
+    ''' <summary>
+    ''' Reads the saved options and level, prepares the drawing bitmaps and starts a new puzzle.
+    ''' </summary>
+    Private Sub PuzzleForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+        Randomize()
+        For Each pic As PictureBox In New PictureBox() {picSuDokuGrid, picBigPause, picSplash, picNewKeypad, picTransforms, picNavigation, picInfo}
+            pic.Image = New Bitmap(pic.Width, pic.Height)
+        Next
+        Using g As Graphics = Graphics.FromImage(picNewKeypad.Image)
+            g.Clear(Color.White)
+            For intDigit As Integer = 1 To 9
+                g.DrawRectangle(pen_GridBorder, (intDigit - 1) * 26, 0, 25, 25)
+                g.DrawString(CStr(intDigit), fntSize12, br_Black, (intDigit - 1) * 26 + 6, 3)
+            Next
+        End Using
+        strPuzzleTypeHeldInRegistry = GetSetting("SuDoku", "Options", "PuzzleType", "3")
+        SetLevel(CInt(strPuzzleTypeHeldInRegistry))
+    End Sub
+
+    Private Sub mnuSimple_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(1)
+    End Sub
+
+    Private Sub mnuEasy_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(2)
+    End Sub
+
+    Private Sub mnuMedium_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(3)
+    End Sub
+
+    Private Sub mnuHard_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(4)
+    End Sub
+
+    Private Sub mnuVeryHard_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(5)
+    End Sub
+
+    Private Sub mnuSuDokuMaster_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetLevel(6)
+    End Sub
+
+    ''' <summary>
+    ''' Sets the level (1 Simple to 6 SuDoku Master), saves it and starts a new puzzle at it.
+    ''' </summary>
+    Private Sub SetLevel(ByVal intLevel As Integer)
+        intPuzzelTypeSlection = intLevel
+        strPuzzleType = New String() {"Simple", "Easy", "Medium", str_mnuHard, str_mnuVeryHard, "SuDoku Master"}(intLevel - 1)
+        dblPercentageDifficulty = New Double() {0.35, 0.45, 0.55, 0.6, 0.65, 0.7}(intLevel - 1)
+        SaveSettings()
+        mnuNEW_Click(Nothing, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The one settings save, under the application name SuDoku.
+    ''' </summary>
+    Private Sub SaveSettings()
+        strPuzzleTypeHeldInRegistry = CStr(intPuzzelTypeSlection)
+        SaveSetting("SuDoku", "Options", "PuzzleType", strPuzzleTypeHeldInRegistry)
+    End Sub
+
+    ''' <summary>
+    ''' Shows the please-wait message on picSplash; timRandom_Tick then builds the puzzle, so the
+    ''' message paints first.
+    ''' </summary>
+    Private Sub mnuNEW_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Using g As Graphics = Graphics.FromImage(picSplash.Image)
+            g.Clear(Color.White)
+            g.DrawString(str_PleaseWait_Conse1Time_Fetching & vbCrLf & str_PleaseWait_Conse2Time_Fetching, fntSize9Bold, br_Black, New RectangleF(8, 80, picSplash.Width - 16, 80))
+        End Using
+        picSplash.Visible = True
+        picSplash.BringToFront()
+        picSplash.Refresh()
+        timRandom.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Builds a new puzzle: a random full grid, then cells emptied in random order, each only while
+    ''' the puzzle keeps exactly one solution, until the level's share of the cells is empty.
+    ''' </summary>
+    Private Sub timRandom_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        timRandom.Stop()
+        Using New JalveVex.SuDoku.GoFreeze(True, Me)
+            intSolve(New Integer(9, 9) {}, 1, True)
+            Dim intGrid(,) As Integer = intGridSetGridList.Clone()
+            For intX As Integer = 1 To 9
+                For intY As Integer = 1 To 9
+                    btCorrectAnswer(intX, intY) = intGrid(intX, intY)
+                Next
+            Next
+            Dim intEmpty As Integer = 0
+            For Each intCell As Integer In Enumerable.Range(0, intNumberOfCells).OrderBy(Function(c) Rnd())
+                If intEmpty >= dblPercentageDifficulty * intNumberOfCells Then Exit For
+                Dim intX As Integer = intCell Mod 9 + 1, intY As Integer = intCell \ 9 + 1, intDigit As Integer = intGrid(intX, intY)
+                intGrid(intX, intY) = 0
+                If intSolve(intGrid, 2) = 1 Then intEmpty += 1 Else intGrid(intX, intY) = intDigit
+            Next
+            StartPuzzle(intGrid)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Starts play with intGrid as the givens (btCorrectAnswer already holds the answer).
+    ''' </summary>
+    Private Sub StartPuzzle(ByVal intGrid(,) As Integer)
+        btInitialGridPosition = intGrid.Clone()
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                btCurrentPosition(intX, intY, 0) = intGrid(intX, intY)
+            Next
+        Next
+        bln_SolvedAllCells = False
+        bln_AutoCheck = True
+        strHintClickOrSolveIt = ""
+        dtTimeStarted = Now
+        picSplash.Visible = False
+        DrawGrid()
+    End Sub
+
+    ''' <summary>
+    ''' The one solver: counts the solutions of intGrid (0 for an empty cell, 1 to 9 for x and y),
+    ''' stopping at intStopAt, digits tried in random order when blnRandomOrder is set. A solution
+    ''' found is left in intGridSetGridList; intGrid is given back as it came.
+    ''' </summary>
+    Private Function intSolve(ByVal intGrid(,) As Integer, ByVal intStopAt As Integer, Optional ByVal blnRandomOrder As Boolean = False) As Integer
+        ' The empty cell with the fewest digits that fit is tried next.
+        Dim intBestX, intBestY As Integer, intBest As Integer = 10
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                If intGrid(intX, intY) = 0 Then
+                    Dim intCount As Integer = 0
+                    For intDigit As Integer = 1 To 9
+                        If blnDigitFits(intGrid, intX, intY, intDigit) Then intCount += 1
+                    Next
+                    If intCount < intBest Then intBest = intCount : intBestX = intX : intBestY = intY
+                ElseIf Not blnDigitFits(intGrid, intX, intY, intGrid(intX, intY)) Then
+                    Return 0
+                End If
+            Next
+        Next
+        If intBest = 10 Then
+            intGridSetGridList = intGrid.Clone()
+            Return 1
+        End If
+        Dim intFound As Integer = 0, intFirst As Integer = If(blnRandomOrder, CInt(Int(Rnd() * 9)), 0)
+        For intTry As Integer = 0 To 8
+            Dim intDigit As Integer = (intFirst + intTry) Mod 9 + 1
+            If intFound < intStopAt AndAlso blnDigitFits(intGrid, intBestX, intBestY, intDigit) Then
+                intGrid(intBestX, intBestY) = intDigit
+                intFound += intSolve(intGrid, intStopAt - intFound, blnRandomOrder)
+                intGrid(intBestX, intBestY) = 0
+            End If
+        Next
+        Return intFound
+    End Function
+
+    ''' <summary>
+    ''' A digit fits a cell when no other cell of its row, column or 3 x 3 box holds it.
+    ''' </summary>
+    Private Function blnDigitFits(ByVal intGrid(,) As Integer, ByVal intX As Integer, ByVal intY As Integer, ByVal intDigit As Integer) As Boolean
+        For intK As Integer = 1 To 9
+            Dim intBoxX As Integer = ((intX - 1) \ 3) * 3 + (intK - 1) Mod 3 + 1, intBoxY As Integer = ((intY - 1) \ 3) * 3 + (intK - 1) \ 3 + 1
+            If (intK <> intX AndAlso intGrid(intK, intY) = intDigit) OrElse (intK <> intY AndAlso intGrid(intX, intK) = intDigit) OrElse _
+               ((intBoxX <> intX OrElse intBoxY <> intY) AndAlso intGrid(intBoxX, intBoxY) = intDigit) Then Return False
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The player's grid as it stands, for the solver.
+    ''' </summary>
+    Private Function intCurrentGrid() As Integer(,)
+        Dim intGrid(9, 9) As Integer
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                intGrid(intX, intY) = btCurrentPosition(intX, intY, 0)
+            Next
+        Next
+        Return intGrid
+    End Function
+
+    ''' <summary>
+    ''' Draws the grid from the arrays: the style's colours, givens in black and the player's digits
+    ''' in blue, the selected cell highlighted while the highlight is on.
+    ''' </summary>
+    Private Sub DrawGrid()
+        Using g As Graphics = Graphics.FromImage(picSuDokuGrid.Image), br_Shade As New SolidBrush(clrForeground)
+            g.Clear(clrBackground)
+            For intX As Integer = 1 To 9
+                For intY As Integer = 1 To 9
+                    Dim rect As New Rectangle((intX - 1) * 26, (intY - 1) * 26, 26, 26)
+                    If ((intX - 1) \ 3 + (intY - 1) \ 3) Mod 2 = 1 Then g.FillRectangle(br_Shade, rect)
+                    If intX = intCellX AndAlso intY = intCellY AndAlso Not bln_Diode Then g.FillRectangle(Br_Diet1, rect)
+                    g.DrawRectangle(pen_Gray, rect)
+                    If btCurrentPosition(intX, intY, 0) > 0 Then g.DrawString(CStr(btCurrentPosition(intX, intY, 0)), fntSize12, If(btInitialGridPosition(intX, intY) > 0, br_Black, br_PointsBlue), rect.X + 5, rect.Y + 3)
+                Next
+            Next
+            For intLine As Integer = 0 To 3
+                g.DrawRectangle(p_BlackLine, intLine * 78 - 1, 0, 1, 234)
+                g.DrawRectangle(p_BlackLine, 0, intLine * 78 - 1, 234, 1)
+            Next
+        End Using
+        picSuDokuGrid.Invalidate()
+    End Sub
+
+    Private Sub picSuDokuGrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        intCellX = Math.Min(e.X \ 26 + 1, 9)
+        intCellY = Math.Min(e.Y \ 26 + 1, 9)
+        DrawGrid()
+    End Sub
+
+    Private Sub picNewKeypad_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        EnterDigit(Math.Min(e.X \ 26 + 1, 9))
+    End Sub
+
+    ''' <summary>
+    ''' The one cell entry: puts intDigit (0 empties) into the selected cell unless it holds a given,
+    ''' then checks whether the puzzle is solved.
+    ''' </summary>
+    Private Sub EnterDigit(ByVal intDigit As Integer)
+        If btInitialGridPosition(intCellX, intCellY) = 0 Then btCurrentPosition(intCellX, intCellY, 0) = intDigit
+        CheckSolved()
+    End Sub
+
+    ''' <summary>
+    ''' While play is checked, a grid that matches btCorrectAnswer in every cell is solved.
+    ''' </summary>
+    Private Sub CheckSolved()
+        DrawGrid()
+        If Not bln_AutoCheck Then Return
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                If btCurrentPosition(intX, intY, 0) <> btCorrectAnswer(intX, intY) Then Return
+            Next
+        Next
+        dblThermometerTime = (Now - dtTimeStarted).TotalSeconds
+        bln_SolvedAllCells = True
+        bln_AutoCheck = False
+        timSolvedIt.Start()
+    End Sub
+
+    Private Sub timSolvedIt_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        timSolvedIt.Stop()
+        MessageBox.Show("Solved in " & strTimeTaken(dblThermometerTime) & ".", "SuDoku")
+    End Sub
+
+    ''' <summary>
+    ''' Seconds as m:ss.
+    ''' </summary>
+    Private Function strTimeTaken(ByVal dblSeconds As Double) As String
+        Return String.Format("{0}:{1:00}", Int(dblSeconds / 60), Int(dblSeconds) Mod 60)
+    End Function
+
+    Private Sub mnuSolveIt_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        strHintClickOrSolveIt = "SolveIt"
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                btCurrentPosition(intX, intY, 0) = btCorrectAnswer(intX, intY)
+            Next
+        Next
+        CheckSolved()
+    End Sub
+
+    Private Sub mnuExitSudoku_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+#End Region
+
+#Region " Until their issues land "
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub HelpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub PuzzleForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub PuzzleForm_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    End Sub
+
+    Private Sub btnEnterOwnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub btnEnterOwnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub cmContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuCloseSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuColorCodeGameScore_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuCredits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuEnterNewSuDoku_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuExportTextFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuGridClickSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuHelpMain_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuHelpMain_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuHintSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuOtherTitles_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuShowScoreAndRating_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuShowTimer_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuSoundsOnOrOff_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStartupSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle12_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle13_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle14_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuStyle9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuTapNHold_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuTools_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuTools_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuTransformSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub mnuUndoSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub picBigPause_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub picInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+
+    Private Sub picNavigation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub picTransforms_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    End Sub
+
+    Private Sub timHighlight_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub timRefreshGrid_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub timSnore_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+    Private Sub txtRegistrationCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
+
+#End Region
+
 #Region " Structures "
 
     ''' <summary>
