@@ -1,17 +1,6 @@
-Imports App.Interop
 Imports JalveVex.Shedule
 
 Public Class GameTests
-    Private Shared Function Cells(ByVal frm As PuzzleForm, ByVal strArray As String) As Integer(,)
-        Dim arr As Array = Reach(frm, strArray), intGrid(9, 9) As Integer
-        For x As Integer = 1 To 9
-            For y As Integer = 1 To 9
-                intGrid(x, y) = If(arr.Rank = 3, arr.GetValue(x, y, 0), arr.GetValue(x, y))
-            Next
-        Next
-        Return intGrid
-    End Function
-
     <Fact>
     Sub NewPuzzleHasOneSolutionAndTheLevelsShareEmpty()
         Using frm As PuzzleForm = NewGame(3)
@@ -47,14 +36,12 @@ Public Class GameTests
     <Fact>
     Sub KeypadEntersADigitAndAGivenRefusesIt()
         Using frm As PuzzleForm = NewGame()
-            Dim intGivens(,) As Integer = Cells(frm, "btInitialGridPosition")
-            Dim intEmpty As Integer = Enumerable.Range(0, 81).First(Function(c) intGivens(c Mod 9 + 1, c \ 9 + 1) = 0)
-            Dim intGiven As Integer = Enumerable.Range(0, 81).First(Function(c) intGivens(c Mod 9 + 1, c \ 9 + 1) > 0)
-            Tap(frm, intEmpty Mod 9 + 1, intEmpty \ 9 + 1, 5)
-            Tap(frm, intGiven Mod 9 + 1, intGiven \ 9 + 1, intGivens(intGiven Mod 9 + 1, intGiven \ 9 + 1) Mod 9 + 1)
-            Dim intCurrent(,) As Integer = Cells(frm, "btCurrentPosition")
-            Assert.Equal(5, intCurrent(intEmpty Mod 9 + 1, intEmpty \ 9 + 1))
-            Assert.Equal(intGivens(intGiven Mod 9 + 1, intGiven \ 9 + 1), intCurrent(intGiven Mod 9 + 1, intGiven \ 9 + 1))
+            Dim ptEmpty As Point = FindCell(frm, False), ptGiven As Point = FindCell(frm, True)
+            Dim intGiven As Integer = Cells(frm, "btInitialGridPosition")(ptGiven.X, ptGiven.Y)
+            Tap(frm, ptEmpty.X, ptEmpty.Y, 5)
+            Tap(frm, ptGiven.X, ptGiven.Y, intGiven Mod 9 + 1)
+            Assert.Equal(5, Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
+            Assert.Equal(intGiven, Cells(frm, "btCurrentPosition")(ptGiven.X, ptGiven.Y))
         End Using
     End Sub
 

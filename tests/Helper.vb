@@ -1,5 +1,4 @@
 Imports System.Reflection
-Imports App.Interop
 
 ' WinForms wants one test at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -30,12 +29,34 @@ Friend Module Helper
     End Function
 
     ''' <summary>
-    ''' Taps cell (x, y) of the grid, then digit intDigit of the keypad.
+    ''' Taps cell (x, y) of the grid, then digit intDigit of the keypad when one is given.
     ''' </summary>
-    Sub Tap(ByVal frm As PuzzleForm, ByVal x As Integer, ByVal y As Integer, ByVal intDigit As Integer)
+    Sub Tap(ByVal frm As PuzzleForm, ByVal x As Integer, ByVal y As Integer, Optional ByVal intDigit As Integer = 0)
         Reach(frm, "picSuDokuGrid_MouseDown", frm.picSuDokuGrid, New MouseEventArgs(MouseButtons.Left, 1, x * 26 - 13, y * 26 - 13, 0))
-        Reach(frm, "picNewKeypad_MouseDown", frm.picNewKeypad, New MouseEventArgs(MouseButtons.Left, 1, intDigit * 26 - 13, 13, 0))
+        If intDigit > 0 Then Reach(frm, "picNewKeypad_MouseDown", frm.picNewKeypad, New MouseEventArgs(MouseButtons.Left, 1, intDigit * 26 - 13, 13, 0))
     End Sub
+
+    ''' <summary>
+    ''' A grid array of the form as (1 to 9, 1 to 9); of btCurrentPosition, its digits.
+    ''' </summary>
+    Function Cells(ByVal frm As PuzzleForm, ByVal strArray As String) As Integer(,)
+        Dim arr As Array = Reach(frm, strArray), intGrid(9, 9) As Integer
+        For x As Integer = 1 To 9
+            For y As Integer = 1 To 9
+                intGrid(x, y) = If(arr.Rank = 3, arr.GetValue(x, y, 0), arr.GetValue(x, y))
+            Next
+        Next
+        Return intGrid
+    End Function
+
+    ''' <summary>
+    ''' The first cell in reading order that holds a given, or that is empty.
+    ''' </summary>
+    Function FindCell(ByVal frm As PuzzleForm, ByVal blnGiven As Boolean) As Point
+        Dim intGivens(,) As Integer = Cells(frm, "btInitialGridPosition")
+        Dim intCell As Integer = Enumerable.Range(0, 81).First(Function(c) (intGivens(c Mod 9 + 1, c \ 9 + 1) > 0) = blnGiven)
+        Return New Point(intCell Mod 9 + 1, intCell \ 9 + 1)
+    End Function
 
     ''' <summary>
     ''' Runs act and closes the message box it opens; gives back the message.

@@ -157,13 +157,13 @@ Partial Class PuzzleForm
         Me.mnuHelpMain = New MenuItem("Help", New MenuItem() {Me.HelpMenuItem, Me.mnuAbout, Me.mnuCredits, Me.MenuItem13, Me.mnuRegister, Me.MenuItem14, Me.mnuOtherTitles})
         Me.MainMenu1 = New MainMenu(New MenuItem() {Me.mnuNEW, Me.mnuTools, Me.mnuOptions, Me.mnuHelpMain})
         Me.cmContextMenu = New ContextMenu
-        Me.ImageList1 = New ImageList
+        Me.ImageList1 = New ImageList With {.ImageSize = New Size(1, 1)}
         Me.mnuEraser = New ToolBarButton("Erase")
         Me.mnuTHint = New ToolBarButton("Hint")
         Me.ClockwiseButton = New ToolBarButton("Rotate")
         Me.GridStyleButton = New ToolBarButton("Style")
         Me.NowButton = New ToolBarButton("Pause")
-        Me.ToolBar1 = New ToolBar With {.ImageList = Me.ImageList1, .Appearance = ToolBarAppearance.Flat, .ButtonSize = New Size(46, 22)}
+        Me.ToolBar1 = New ToolBar With {.ImageList = Me.ImageList1, .Appearance = ToolBarAppearance.Flat, .ButtonSize = New Size(47, 22)}
         Me.ToolBar1.Buttons.AddRange(New ToolBarButton() {Me.mnuEraser, Me.mnuTHint, Me.ClockwiseButton, Me.GridStyleButton, Me.NowButton})
         Me.timRandom = New Timer(Me.components) With {.Interval = 100}
         Me.timRefreshGrid = New Timer(Me.components) With {.Interval = 1000, .Enabled = True}

@@ -472,8 +472,28 @@ Partial Public Class PuzzleForm
                 g.DrawString(CStr(intDigit), fntSize12, br_Black, (intDigit - 1) * 26 + 6, 3)
             Next
         End Using
+        Using g As Graphics = Graphics.FromImage(picBigPause.Image)
+            g.FillRectangle(br_PausedBackground, 0, 0, picBigPause.Width, picBigPause.Height)
+            g.DrawString("Paused", fntSize14Bold, Brushes.White, 75, 100)
+        End Using
+        Using g As Graphics = Graphics.FromImage(picNavigation.Image)
+            g.Clear(Color.White)
+            g.DrawString("»", fntSize14Bold, br_Black, 0, 0)
+        End Using
         strPuzzleTypeHeldInRegistry = GetSetting("SuDoku", "Options", "PuzzleType", "3")
-        SetLevel(CInt(strPuzzleTypeHeldInRegistry))
+        intPuzzelTypeSlection = CInt(strPuzzleTypeHeldInRegistry)
+        strGridStyleHeldInRegistry = GetSetting("SuDoku", "Options", "GridStyle", "8")
+        strTransformHeldInRegistry = GetSetting("SuDoku", "Options", "Transform", "7")
+        intSelectedTransform = CInt(strTransformHeldInRegistry)
+        Dim objOptions As Object = fac_complete
+        For Each fld As Reflection.FieldInfo In GetType(GameOptions).GetFields()
+            If fld.FieldType Is GetType(Boolean) Then fld.SetValue(objOptions, CBool(GetSetting("SuDoku", "Options", fld.Name, "False")))
+        Next
+        fac_complete = objOptions
+        ShowOptions()
+        DrawTransforms()
+        SetGridStyle(CInt(strGridStyleHeldInRegistry))
+        SetLevel(intPuzzelTypeSlection)
     End Sub
 
     Private Sub mnuSimple_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -512,11 +532,19 @@ Partial Public Class PuzzleForm
     End Sub
 
     ''' <summary>
-    ''' The one settings save, under the application name SuDoku.
+    ''' The one settings save, under the application name SuDoku: the level, grid style, transform
+    ''' and every option of fac_complete.
     ''' </summary>
     Private Sub SaveSettings()
         strPuzzleTypeHeldInRegistry = CStr(intPuzzelTypeSlection)
+        strGridStyleHeldInRegistry = CStr(intSelectedGridStyle)
+        strTransformHeldInRegistry = CStr(intSelectedTransform)
         SaveSetting("SuDoku", "Options", "PuzzleType", strPuzzleTypeHeldInRegistry)
+        SaveSetting("SuDoku", "Options", "GridStyle", strGridStyleHeldInRegistry)
+        SaveSetting("SuDoku", "Options", "Transform", strTransformHeldInRegistry)
+        For Each fld As Reflection.FieldInfo In GetType(GameOptions).GetFields()
+            If fld.FieldType Is GetType(Boolean) Then SaveSetting("SuDoku", "Options", fld.Name, fld.GetValue(fac_complete))
+        Next
     End Sub
 
     ''' <summary>
@@ -573,6 +601,9 @@ Partial Public Class PuzzleForm
         bln_AutoCheck = True
         strHintClickOrSolveIt = ""
         dtTimeStarted = Now
+        intTimeBeenPaused = 0
+        picBigPause.Visible = False
+        timSnore.Start()
         picSplash.Visible = False
         DrawGrid()
     End Sub
@@ -666,10 +697,14 @@ Partial Public Class PuzzleForm
     Private Sub picSuDokuGrid_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         intCellX = Math.Min(e.X \ 26 + 1, 9)
         intCellY = Math.Min(e.Y \ 26 + 1, 9)
+        timSnore.Stop()
+        timSnore.Start()
         DrawGrid()
     End Sub
 
     Private Sub picNewKeypad_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        timSnore.Stop()
+        timSnore.Start()
         EnterDigit(Math.Min(e.X \ 26 + 1, 9))
     End Sub
 
@@ -693,7 +728,7 @@ Partial Public Class PuzzleForm
                 If btCurrentPosition(intX, intY, 0) <> btCorrectAnswer(intX, intY) Then Return
             Next
         Next
-        dblThermometerTime = (Now - dtTimeStarted).TotalSeconds
+        dblThermometerTime = dblTimeTaken()
         bln_SolvedAllCells = True
         bln_AutoCheck = False
         timSolvedIt.Start()
@@ -727,21 +762,231 @@ Partial Public Class PuzzleForm
 
 #End Region
 
+#Region " Grid tools "
+
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+        If e.Button Is mnuEraser Then
+            EnterDigit(0)
+        ElseIf e.Button Is mnuTHint Then
+            If btInitialGridPosition(intCellX, intCellY) = 0 Then dblThermometerHintCount += 1
+            EnterDigit(btCorrectAnswer(intCellX, intCellY))
+        ElseIf e.Button Is ClockwiseButton Then
+            TransformPuzzle(1)
+        ElseIf e.Button Is GridStyleButton Then
+            SetGridStyle(intSelectedGridStyle Mod 14 + 1)
+        ElseIf e.Button Is NowButton Then
+            PauseGame()
+        End If
+    End Sub
+
+    Private Sub PuzzleForm_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        PauseGame()
+    End Sub
+
+    Private Sub timSnore_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        PauseGame()
+    End Sub
+
+    ''' <summary>
+    ''' Stops the clock and covers the grid with picBigPause until it is tapped.
+    ''' </summary>
+    Private Sub PauseGame()
+        timSnore.Stop()
+        If picBigPause.Visible Then Return
+        dtTimeHasBeenPaused = Now
+        picBigPause.Visible = True
+        picBigPause.BringToFront()
+    End Sub
+
+    Private Sub picBigPause_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        dtTimeResumed = Now
+        intTimeBeenPaused += CInt((dtTimeResumed - dtTimeHasBeenPaused).TotalSeconds)
+        picBigPause.Visible = False
+        timSnore.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Seconds played since dtTimeStarted, the paused spans left out; fixed once solved.
+    ''' </summary>
+    Private Function dblTimeTaken() As Double
+        If bln_SolvedAllCells Then Return dblThermometerTime
+        Return (If(picBigPause.Visible, dtTimeHasBeenPaused, Now) - dtTimeStarted).TotalSeconds - intTimeBeenPaused
+    End Function
+
+    Private Sub PuzzleForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.Refresh()
+    End Sub
+
+    Private Sub mnuStyle1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(1)
+    End Sub
+
+    Private Sub mnuStyle2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(2)
+    End Sub
+
+    Private Sub mnuStyle3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(3)
+    End Sub
+
+    Private Sub mnuStyle4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(4)
+    End Sub
+
+    Private Sub mnuStyle5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(5)
+    End Sub
+
+    Private Sub mnuStyle6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(6)
+    End Sub
+
+    Private Sub mnuStyle7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(7)
+    End Sub
+
+    Private Sub mnuStyle8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(8)
+    End Sub
+
+    Private Sub mnuStyle9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(9)
+    End Sub
+
+    Private Sub mnuStyle10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(10)
+    End Sub
+
+    Private Sub mnuStyle11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(11)
+    End Sub
+
+    Private Sub mnuStyle12_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(12)
+    End Sub
+
+    Private Sub mnuStyle13_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(13)
+    End Sub
+
+    Private Sub mnuStyle14_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        SetGridStyle(14)
+    End Sub
+
+    ''' <summary>
+    ''' Chooses grid style intStyle (1 to 14), a pair of colours from the table: the background and
+    ''' the shading of alternate 3 x 3 boxes.
+    ''' </summary>
+    Private Sub SetGridStyle(ByVal intStyle As Integer)
+        Dim clrStyles() As Color = {Color.White, Color.LightGray, Color.White, Color.LightBlue, Color.White, Color.LightGreen, _
+            Color.White, Color.MistyRose, Color.Ivory, Color.Khaki, Color.Honeydew, Color.PaleGreen, Color.AliceBlue, Color.LightSteelBlue, _
+            Color.Lavender, Color.Thistle, Color.LightYellow, Color.PeachPuff, Color.Azure, Color.PaleTurquoise, Color.Linen, Color.Wheat, _
+            Color.WhiteSmoke, Color.Silver, Color.LemonChiffon, Color.LightSkyBlue, Color.Beige, Color.Pink}
+        intSelectedGridStyle = intStyle
+        clrBackground = clrStyles(intStyle * 2 - 2)
+        clrForeground = clrStyles(intStyle * 2 - 1)
+        For Each mnu As MenuItem In mnuChangeGridStyle.MenuItems
+            mnu.Checked = mnu.Index = intStyle - 1
+        Next
+        SaveSettings()
+        DrawGrid()
+    End Sub
+
+    ''' <summary>
+    ''' Draws the strip of the 8 transforms, the selected one highlighted.
+    ''' </summary>
+    Private Sub DrawTransforms()
+        Using g As Graphics = Graphics.FromImage(picTransforms.Image)
+            g.Clear(Color.White)
+            For intTransform As Integer = 1 To 8
+                Dim rect As New Rectangle((intTransform - 1) * 26, 0, 25, 25)
+                If intTransform = intSelectedTransform Then g.FillRectangle(Br_Diet1, rect)
+                g.DrawRectangle(pen_GridBorder, rect)
+                g.DrawString(New String() {"↻", "½", "↺", "↔", "↕", "\", "/", "10-"}(intTransform - 1), fntSize9Bold, br_Black, rect.X + 2, 5)
+            Next
+        End Using
+        picTransforms.Invalidate()
+    End Sub
+
+    Private Sub picTransforms_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        intSelectedTransform = Math.Min(e.X \ 26 + 1, 8)
+        SaveSettings()
+        DrawTransforms()
+        TransformPuzzle(intSelectedTransform)
+    End Sub
+
+    ''' <summary>
+    ''' The one transform routine: applies transform intTransform (1 quarter turn clockwise, 2 half
+    ''' turn, 3 quarter turn anticlockwise, 4 and 5 mirrors left to right and top to bottom, 6 and 7
+    ''' mirrors on the diagonals, 8 each digit d to 10 - d) to the givens, the player's digits and the
+    ''' answer, so that the puzzle stays the same puzzle.
+    ''' </summary>
+    Private Sub TransformPuzzle(ByVal intTransform As Integer)
+        Dim intGivens(,) As Integer = btInitialGridPosition.Clone(), intCurrent(,) As Integer = intCurrentGrid(), btAnswer(,) As Byte = btCorrectAnswer.Clone()
+        Dim Mapped = Function(intDigit As Integer) If(intTransform = 8 AndAlso intDigit > 0, 10 - intDigit, intDigit)
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                ' The cell whose digit comes to (intX, intY), for each transform in turn.
+                Dim intFrom() As Integer = {intY, 10 - intX, 10 - intX, 10 - intY, 10 - intY, intX, 10 - intX, intY, intX, 10 - intY, intY, intX, 10 - intY, 10 - intX, intX, intY}
+                Dim intFromX As Integer = intFrom(intTransform * 2 - 2), intFromY As Integer = intFrom(intTransform * 2 - 1)
+                btInitialGridPosition(intX, intY) = Mapped(intGivens(intFromX, intFromY))
+                btCurrentPosition(intX, intY, 0) = Mapped(intCurrent(intFromX, intFromY))
+                btCorrectAnswer(intX, intY) = Mapped(btAnswer(intFromX, intFromY))
+            Next
+        Next
+        DrawGrid()
+    End Sub
+
+    Private Sub picNavigation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        For intStep As Integer = 1 To 81
+            Dim intCell As Integer = ((intCellY - 1) * 9 + intCellX - 1 + intStep) Mod 81
+            If btCurrentPosition(intCell Mod 9 + 1, intCell \ 9 + 1, 0) = 0 Then
+                intCellX = intCell Mod 9 + 1
+                intCellY = intCell \ 9 + 1
+                Exit For
+            End If
+        Next
+        DrawGrid()
+    End Sub
+
+    Private Sub timHighlight_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        bln_Diode = Not bln_Diode
+        DrawGrid()
+    End Sub
+
+    Private Sub mnuTapNHold_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.TapAndHold = Not fac_complete.TapAndHold
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the options: each item's check, and the tap-and-hold menu on the grid while it is on.
+    ''' </summary>
+    Private Sub ShowOptions()
+        mnuTapNHold.Checked = fac_complete.TapAndHold
+        picSuDokuGrid.ContextMenu = If(fac_complete.TapAndHold, cmContextMenu, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the tap-and-hold menu with the digits that may still go in the selected cell.
+    ''' </summary>
+    Private Sub cmContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+        cmContextMenu.MenuItems.Clear()
+        If btInitialGridPosition(intCellX, intCellY) > 0 Then Return
+        For intDigit As Integer = 1 To 9
+            If blnDigitFits(intCurrentGrid(), intCellX, intCellY, intDigit) Then cmContextMenu.MenuItems.Add(CStr(intDigit), Sub(mnu As Object, ev As EventArgs) EnterDigit(CInt(mnu.Text)))
+        Next
+    End Sub
+
+#End Region
+
 #Region " Until their issues land "
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub HelpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub PuzzleForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub PuzzleForm_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
     End Sub
 
     Private Sub btnEnterOwnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -751,9 +996,6 @@ Partial Public Class PuzzleForm
     End Sub
 
     Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub cmContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -804,51 +1046,6 @@ Partial Public Class PuzzleForm
     Private Sub mnuStartupSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub mnuStyle10_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle11_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle12_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle13_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle14_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuStyle9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuTapNHold_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
     Private Sub mnuTools_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
@@ -861,25 +1058,10 @@ Partial Public Class PuzzleForm
     Private Sub mnuUndoSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub picBigPause_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
     Private Sub picInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
     End Sub
 
-    Private Sub picNavigation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub picTransforms_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-    End Sub
-
-    Private Sub timHighlight_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
     Private Sub timRefreshGrid_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub timSnore_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub txtRegistrationCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
