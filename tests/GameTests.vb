@@ -48,16 +48,10 @@ Public Class GameTests
     <Fact>
     Sub LastCorrectDigitSolvesThePuzzle()
         Using frm As PuzzleForm = NewGame()
-            Dim intAnswer(,) As Integer = Cells(frm, "btCorrectAnswer"), btCurrent(,,) As Byte = Reach(frm, "btCurrentPosition")
-            Dim intLast As Integer = Enumerable.Range(0, 81).Last(Function(c) btCurrent(c Mod 9 + 1, c \ 9 + 1, 0) = 0)
-            For x As Integer = 1 To 9
-                For y As Integer = 1 To 9
-                    If x <> intLast Mod 9 + 1 OrElse y <> intLast \ 9 + 1 Then btCurrent(x, y, 0) = intAnswer(x, y)
-                Next
-            Next
-            Tap(frm, intLast Mod 9 + 1, intLast \ 9 + 1, intAnswer(intLast Mod 9 + 1, intLast \ 9 + 1) Mod 9 + 1)
+            Dim ptLast As Point = FillAllButOne(frm), intDigit As Integer = Cells(frm, "btCorrectAnswer")(ptLast.X, ptLast.Y)
+            Tap(frm, ptLast.X, ptLast.Y, intDigit Mod 9 + 1)
             Assert.False(Reach(frm, "bln_SolvedAllCells"))
-            Tap(frm, intLast Mod 9 + 1, intLast \ 9 + 1, intAnswer(intLast Mod 9 + 1, intLast \ 9 + 1))
+            Tap(frm, ptLast.X, ptLast.Y, intDigit)
             Assert.True(Reach(frm, "bln_SolvedAllCells"))
             Assert.StartsWith("Solved in 0:0", Answer(Sub() Reach(frm, "timSolvedIt_Tick", Nothing, EventArgs.Empty)))
             Assert.False(frm.timSolvedIt.Enabled)

@@ -59,6 +59,18 @@ Friend Module Helper
     End Function
 
     ''' <summary>
+    ''' Fills every empty cell but the last with its answer; gives back the last.
+    ''' </summary>
+    Function FillAllButOne(ByVal frm As PuzzleForm) As Point
+        Dim intAnswer(,) As Integer = Cells(frm, "btCorrectAnswer"), btCurrent(,,) As Byte = Reach(frm, "btCurrentPosition")
+        Dim intLast As Integer = Enumerable.Range(0, 81).Last(Function(c) btCurrent(c Mod 9 + 1, c \ 9 + 1, 0) = 0)
+        For intCell As Integer = 0 To intLast - 1
+            btCurrent(intCell Mod 9 + 1, intCell \ 9 + 1, 0) = intAnswer(intCell Mod 9 + 1, intCell \ 9 + 1)
+        Next
+        Return New Point(intLast Mod 9 + 1, intLast \ 9 + 1)
+    End Function
+
+    ''' <summary>
     ''' Runs act and closes the message box it opens; gives back the message.
     ''' </summary>
     Function Answer(ByVal act As Action) As String

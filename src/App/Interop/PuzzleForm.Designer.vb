@@ -177,7 +177,7 @@ Partial Class PuzzleForm
         Me.picNewKeypad = New PictureBox With {.Bounds = New Rectangle(3, 270, 234, 26)}
         Me.picTransforms = New PictureBox With {.Bounds = New Rectangle(3, 300, 208, 26)}
         Me.picNavigation = New PictureBox With {.Bounds = New Rectangle(213, 300, 24, 26)}
-        Me.picInfo = New PictureBox With {.Dock = DockStyle.Fill}
+        Me.picInfo = New PictureBox With {.Bounds = New Rectangle(0, 0, 234, 20)}
         Me.fraInfo = New Panel With {.Bounds = New Rectangle(3, 330, 234, 20)}
         Me.fraInfo.Controls.Add(Me.picInfo)
         Me.btnEnterOwnOk = New Button With {.Bounds = New Rectangle(3, 330, 115, 20), .Text = "OK", .Visible = False}

@@ -485,11 +485,16 @@ Partial Public Class PuzzleForm
         strGridStyleHeldInRegistry = GetSetting("SuDoku", "Options", "GridStyle", "8")
         strTransformHeldInRegistry = GetSetting("SuDoku", "Options", "Transform", "7")
         intSelectedTransform = CInt(strTransformHeldInRegistry)
-        Dim objOptions As Object = fac_complete
+        Dim objOptions As ValueType = fac_complete
         For Each fld As Reflection.FieldInfo In GetType(GameOptions).GetFields()
             If fld.FieldType Is GetType(Boolean) Then fld.SetValue(objOptions, CBool(GetSetting("SuDoku", "Options", fld.Name, "False")))
         Next
         fac_complete = objOptions
+        mnuColorCodeGameScore.Checked = CBool(GetSetting("SuDoku", "Options", "ColorCodeGameScore", "False"))
+        dblThermometerPoints = CDbl(GetSetting("SuDoku", "Score", "Points", "0"))
+        intHypotenuseThermoterSolvedPuzzles = CDbl(GetSetting("SuDoku", "Score", "Solved", "0"))
+        strTime = GetSetting("SuDoku", "Score", "BestTime", "")
+        strWorstScore = GetSetting("SuDoku", "Score", "WorstTime", "")
         ShowOptions()
         DrawTransforms()
         SetGridStyle(CInt(strGridStyleHeldInRegistry))
@@ -533,7 +538,7 @@ Partial Public Class PuzzleForm
 
     ''' <summary>
     ''' The one settings save, under the application name SuDoku: the level, grid style, transform
-    ''' and every option of fac_complete.
+    ''' every option of fac_complete, the total points, the puzzles solved and the best and worst times.
     ''' </summary>
     Private Sub SaveSettings()
         strPuzzleTypeHeldInRegistry = CStr(intPuzzelTypeSlection)
@@ -545,6 +550,11 @@ Partial Public Class PuzzleForm
         For Each fld As Reflection.FieldInfo In GetType(GameOptions).GetFields()
             If fld.FieldType Is GetType(Boolean) Then SaveSetting("SuDoku", "Options", fld.Name, fld.GetValue(fac_complete))
         Next
+        SaveSetting("SuDoku", "Options", "ColorCodeGameScore", mnuColorCodeGameScore.Checked)
+        SaveSetting("SuDoku", "Score", "Points", dblThermometerPoints)
+        SaveSetting("SuDoku", "Score", "Solved", intHypotenuseThermoterSolvedPuzzles)
+        SaveSetting("SuDoku", "Score", "BestTime", strTime)
+        SaveSetting("SuDoku", "Score", "WorstTime", strWorstScore)
     End Sub
 
     ''' <summary>
@@ -736,7 +746,18 @@ Partial Public Class PuzzleForm
 
     Private Sub timSolvedIt_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         timSolvedIt.Stop()
-        MessageBox.Show("Solved in " & strTimeTaken(dblThermometerTime) & ".", "SuDoku")
+        ' A puzzle solved by the player earns its level's points; one finished by Solve It earns none.
+        Dim dblPoints As Double = 0
+        If strHintClickOrSolveIt <> "SolveIt" Then
+            dblPoints = New Double() {intPointsGivenPerPuzzleType, dblEasyPointPuzzel, dblMediumPointPuzzel, dblHardPointPuzzel, dblVeryHardPointPuzzel, dblVeryHardPointPuzzel}(intPuzzelTypeSlection - 1)
+            dblThermometerPoints += dblPoints
+            intHypotenuseThermoterSolvedPuzzles += 1
+            If strTime = "" OrElse dblThermometerTime < CDbl(strTime) Then strTime = CStr(dblThermometerTime)
+            If strWorstScore = "" OrElse dblThermometerTime > CDbl(strWorstScore) Then strWorstScore = CStr(dblThermometerTime)
+            SaveSettings()
+            timRefreshGrid_Tick(Nothing, Nothing)
+        End If
+        MessageBox.Show("Solved in " & strTimeTaken(dblThermometerTime) & ". Points earned: " & dblPoints, "SuDoku")
     End Sub
 
     ''' <summary>
@@ -961,11 +982,15 @@ Partial Public Class PuzzleForm
     End Sub
 
     ''' <summary>
-    ''' Shows the options: each item's check, and the tap-and-hold menu on the grid while it is on.
+    ''' Shows the options: each item's check, the tap-and-hold menu on the grid while it is on, and
+    ''' picInfo.
     ''' </summary>
     Private Sub ShowOptions()
         mnuTapNHold.Checked = fac_complete.TapAndHold
+        mnuShowTimer.Checked = fac_complete.ShowTimer
+        mnuShowScoreAndRating.Checked = fac_complete.ShowScore
         picSuDokuGrid.ContextMenu = If(fac_complete.TapAndHold, cmContextMenu, Nothing)
+        timRefreshGrid_Tick(Nothing, Nothing)
     End Sub
 
     ''' <summary>
@@ -977,6 +1002,57 @@ Partial Public Class PuzzleForm
         For intDigit As Integer = 1 To 9
             If blnDigitFits(intCurrentGrid(), intCellX, intCellY, intDigit) Then cmContextMenu.MenuItems.Add(CStr(intDigit), Sub(mnu As Object, ev As EventArgs) EnterDigit(CInt(mnu.Text)))
         Next
+    End Sub
+
+#End Region
+
+#Region " Time and score "
+
+    Private Sub mnuShowTimer_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.ShowTimer = Not fac_complete.ShowTimer
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    Private Sub mnuShowScoreAndRating_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.ShowScore = Not fac_complete.ShowScore
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    Private Sub mnuColorCodeGameScore_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        mnuColorCodeGameScore.Checked = Not mnuColorCodeGameScore.Checked
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    ''' <summary>
+    ''' Redraws picInfo: the time taken while the timer is shown, and while the score is, the rating
+    ''' bar filled in proportion to the total against one million points.
+    ''' </summary>
+    Private Sub timRefreshGrid_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+        dblProportionOfOneMillion = Math.Min(dblThermometerPoints / dblOneMillionPoints, 1)
+        Using g As Graphics = Graphics.FromImage(picInfo.Image)
+            g.Clear(Color.White)
+            If fac_complete.ShowTimer Then g.DrawString(str_frmMain_TimeLabelHintCount & strTimeTaken(dblTimeTaken()), fntSize9Bold, br_Black, 0, 2)
+            If fac_complete.ShowScore Then
+                Dim rect As New Rectangle(picInfo.Width - intRatingBarWidth - 2, 3, intRatingBarWidth, 13)
+                g.FillRectangle(If(mnuColorCodeGameScore.Checked, br_ThermometerRed, Brushes.White), rect)
+                g.FillRectangle(If(mnuColorCodeGameScore.Checked, br_ThermometerGreen, br_DarkGrey), rect.X, rect.Y, CInt(intRatingBarWidth * dblProportionOfOneMillion), rect.Height)
+                g.DrawRectangle(pen_Black, rect)
+            End If
+        End Using
+        picInfo.Invalidate()
+    End Sub
+
+    Private Sub picInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If intHypotenuseThermoterSolvedPuzzles = 0 Then
+            MessageBox.Show("No puzzle is solved yet.", "SuDoku")
+        Else
+            MessageBox.Show(strThermometerTotalePossiblePoints1000000 & dblThermometerPoints & vbCrLf & "Proportion of one million = " & dblProportionOfOneMillion & vbCrLf & _
+                "Puzzles solved = " & intHypotenuseThermoterSolvedPuzzles & vbCrLf & str_ThermometerActualTimeAtBestWorstLable & vbCrLf & _
+                "Best = " & strTimeTaken(strTime) & ", Worst = " & strTimeTaken(strWorstScore), "SuDoku")
+        End If
     End Sub
 
 #End Region
@@ -1002,9 +1078,6 @@ Partial Public Class PuzzleForm
     End Sub
 
     Private Sub mnuCloseSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuColorCodeGameScore_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub mnuCredits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -1034,12 +1107,6 @@ Partial Public Class PuzzleForm
     Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub mnuShowScoreAndRating_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuShowTimer_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
     Private Sub mnuSoundsOnOrOff_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
@@ -1056,12 +1123,6 @@ Partial Public Class PuzzleForm
     End Sub
 
     Private Sub mnuUndoSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub picInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-    End Sub
-
-    Private Sub timRefreshGrid_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub txtRegistrationCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
