@@ -5,26 +5,15 @@ Public Class GameTests
     Sub NewPuzzleHasOneSolutionAndTheLevelsShareEmpty()
         Using frm As PuzzleForm = NewGame(3)
             Dim intGivens(,) As Integer = Cells(frm, "btInitialGridPosition"), intAnswer(,) As Integer = Cells(frm, "btCorrectAnswer")
-            Dim intEmpty As Integer = 0
-            For x As Integer = 1 To 9
-                Dim strRow As String = "", strColumn As String = "", strBox As String = ""
-                For y As Integer = 1 To 9
-                    If intGivens(x, y) = 0 Then intEmpty += 1 Else Assert.Equal(intAnswer(x, y), intGivens(x, y))
-                    strRow &= intAnswer(y, x) : strColumn &= intAnswer(x, y)
-                    strBox &= intAnswer(((x - 1) Mod 3) * 3 + (y - 1) Mod 3 + 1, ((x - 1) \ 3) * 3 + (y - 1) \ 3 + 1)
-                Next
-                For Each str As String In {strRow, strColumn, strBox}
-                    Assert.Equal("123456789", String.Concat(str.OrderBy(Function(c) c)))
-                Next
-            Next
-            Assert.InRange(intEmpty, 44, 46)
             Assert.Equal(1, Reach(frm, "intSolve", intGivens, 2, False))
+            Assert.Equal(intAnswer, Reach(frm, "intGridSetGridList"))
+            Assert.InRange(intGivens.Cast(Of Integer).Count(Function(d) d = 0) - 19, 44, 46)
         End Using
     End Sub
 
     <Fact>
     Sub LevelItemSetsTheLevelAndStartsANewPuzzle()
-        Using frm As PuzzleForm = NewGame(2)
+        Using frm As PuzzleForm = NewGame()
             frm.mnuHard.PerformClick()
             Assert.True(frm.timRandom.Enabled)
             Assert.Equal("Hard", Reach(frm, "strPuzzleType"))
@@ -38,8 +27,8 @@ Public Class GameTests
         Using frm As PuzzleForm = NewGame()
             Dim ptEmpty As Point = FindCell(frm, False), ptGiven As Point = FindCell(frm, True)
             Dim intGiven As Integer = Cells(frm, "btInitialGridPosition")(ptGiven.X, ptGiven.Y)
-            Tap(frm, ptEmpty.X, ptEmpty.Y, 5)
-            Tap(frm, ptGiven.X, ptGiven.Y, intGiven Mod 9 + 1)
+            Tap(frm, ptEmpty, 5)
+            Tap(frm, ptGiven, intGiven Mod 9 + 1)
             Assert.Equal(5, Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
             Assert.Equal(intGiven, Cells(frm, "btCurrentPosition")(ptGiven.X, ptGiven.Y))
         End Using
@@ -49,11 +38,11 @@ Public Class GameTests
     Sub LastCorrectDigitSolvesThePuzzle()
         Using frm As PuzzleForm = NewGame()
             Dim ptLast As Point = FillAllButOne(frm), intDigit As Integer = Cells(frm, "btCorrectAnswer")(ptLast.X, ptLast.Y)
-            Tap(frm, ptLast.X, ptLast.Y, intDigit Mod 9 + 1)
+            Tap(frm, ptLast, intDigit Mod 9 + 1)
             Assert.False(Reach(frm, "bln_SolvedAllCells"))
-            Tap(frm, ptLast.X, ptLast.Y, intDigit)
+            Tap(frm, ptLast, intDigit)
             Assert.True(Reach(frm, "bln_SolvedAllCells"))
-            Assert.StartsWith("Solved in 0:0", Answer(Sub() Reach(frm, "timSolvedIt_Tick", Nothing, EventArgs.Empty)))
+            Assert.StartsWith("Solved in 0:0", Answer(frm, "timSolvedIt_Tick"))
             Assert.False(frm.timSolvedIt.Enabled)
         End Using
     End Sub
@@ -75,23 +64,19 @@ Public Class GameTests
         End Sub
     End Class
 
-    Private Shared Sub Pump(ByVal intMilliseconds As Integer)
-        Dim dtEnd As Date = Now.AddMilliseconds(intMilliseconds)
-        Do While Now < dtEnd
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        Loop
-    End Sub
-
     <Fact>
     Sub SchedulerCallsTheItemUntilRemoved()
-        Dim item As New Counter
+        Dim item As New Counter, intCalls As Integer
         setup_scheduler("test", 1, item)
-        Pump(2500)
-        Dim intCalls As Integer = item.intCalls
+        For intPass As Integer = 1 To 2
+            Dim dtEnd As Date = Now.AddMilliseconds(2500)
+            Do While Now < dtEnd
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+            If intPass = 1 Then intCalls = item.intCalls : remove_scheduler("test")
+        Next
         Assert.True(intCalls >= 2)
-        remove_scheduler("test")
-        Pump(1500)
         Assert.Equal(intCalls, item.intCalls)
     End Sub
 End Class

@@ -4,63 +4,50 @@ Imports System.Reflection
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Friend Module Helper
-    ''' <summary>
-    ''' Reaches a private member: calls the method strName with args, or else gives the field
-    ''' strName, setting it first when one value is given.
-    ''' </summary>
+    ' Calls the private method strName (a handler given no arguments gets Nothing and EventArgs.Empty),
+    ' or else gives the field strName, setting it first when one value is given.
     Function Reach(ByVal obj As Object, ByVal strName As String, ParamArray args() As Object) As Object
         Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
         Dim method As MethodInfo = obj.GetType().GetMethod(strName, flags)
-        If method IsNot Nothing Then Return method.Invoke(obj, args)
+        If method IsNot Nothing Then Return method.Invoke(obj, If(args.Length < method.GetParameters().Length, {Nothing, EventArgs.Empty}, args))
         Dim field As FieldInfo = obj.GetType().GetField(strName, flags)
         If args.Length = 1 Then field.SetValue(obj, args(0))
         Return field.GetValue(obj)
     End Function
 
-    ''' <summary>
-    ''' The game window, shown, with its first puzzle built at level intLevel.
-    ''' </summary>
+    ' The game window, shown, with its first puzzle built at level intLevel.
     Function NewGame(Optional ByVal intLevel As Integer = 2) As PuzzleForm
         SaveSetting("SuDoku", "Options", "PuzzleType", CStr(intLevel))
         Dim frm As New PuzzleForm
         frm.Show()
-        Reach(frm, "timRandom_Tick", Nothing, EventArgs.Empty)
+        Reach(frm, "timRandom_Tick")
         Return frm
     End Function
 
-    ''' <summary>
-    ''' Taps cell (x, y) of the grid, then digit intDigit of the keypad when one is given.
-    ''' </summary>
-    Sub Tap(ByVal frm As PuzzleForm, ByVal x As Integer, ByVal y As Integer, Optional ByVal intDigit As Integer = 0)
-        Reach(frm, "picSuDokuGrid_MouseDown", frm.picSuDokuGrid, New MouseEventArgs(MouseButtons.Left, 1, x * 26 - 13, y * 26 - 13, 0))
-        If intDigit > 0 Then Reach(frm, "picNewKeypad_MouseDown", frm.picNewKeypad, New MouseEventArgs(MouseButtons.Left, 1, intDigit * 26 - 13, 13, 0))
+    ' Taps cell pt of the grid, then digit intDigit of the keypad when one is given.
+    Sub Tap(ByVal frm As PuzzleForm, ByVal pt As Point, Optional ByVal intDigit As Integer = 0)
+        Reach(frm, "picSuDokuGrid_MouseDown", Nothing, New MouseEventArgs(MouseButtons.Left, 1, pt.X * 26 - 13, pt.Y * 26 - 13, 0))
+        If intDigit > 0 Then Reach(frm, "picNewKeypad_MouseDown", Nothing, New MouseEventArgs(MouseButtons.Left, 1, intDigit * 26 - 13, 13, 0))
     End Sub
 
-    ''' <summary>
-    ''' A grid array of the form as (1 to 9, 1 to 9); of btCurrentPosition, its digits.
-    ''' </summary>
+    ' A grid array of the form as (1 to 9, 1 to 9); of btCurrentPosition, its digits.
     Function Cells(ByVal frm As PuzzleForm, ByVal strArray As String) As Integer(,)
         Dim arr As Array = Reach(frm, strArray), intGrid(9, 9) As Integer
-        For x As Integer = 1 To 9
-            For y As Integer = 1 To 9
-                intGrid(x, y) = If(arr.Rank = 3, arr.GetValue(x, y, 0), arr.GetValue(x, y))
-            Next
+        For intCell As Integer = 0 To 80
+            Dim x As Integer = intCell Mod 9 + 1, y As Integer = intCell \ 9 + 1
+            intGrid(x, y) = If(arr.Rank = 3, arr.GetValue(x, y, 0), arr.GetValue(x, y))
         Next
         Return intGrid
     End Function
 
-    ''' <summary>
-    ''' The first cell in reading order that holds a given, or that is empty.
-    ''' </summary>
+    ' The first cell in reading order that holds a given, or that is empty.
     Function FindCell(ByVal frm As PuzzleForm, ByVal blnGiven As Boolean) As Point
         Dim intGivens(,) As Integer = Cells(frm, "btInitialGridPosition")
         Dim intCell As Integer = Enumerable.Range(0, 81).First(Function(c) (intGivens(c Mod 9 + 1, c \ 9 + 1) > 0) = blnGiven)
         Return New Point(intCell Mod 9 + 1, intCell \ 9 + 1)
     End Function
 
-    ''' <summary>
-    ''' Fills every empty cell but the last with its answer; gives back the last.
-    ''' </summary>
+    ' Fills every empty cell but the last with its answer; gives back the last.
     Function FillAllButOne(ByVal frm As PuzzleForm) As Point
         Dim intAnswer(,) As Integer = Cells(frm, "btCorrectAnswer"), btCurrent(,,) As Byte = Reach(frm, "btCurrentPosition")
         Dim intLast As Integer = Enumerable.Range(0, 81).Last(Function(c) btCurrent(c Mod 9 + 1, c \ 9 + 1, 0) = 0)
@@ -70,19 +57,17 @@ Friend Module Helper
         Return New Point(intLast Mod 9 + 1, intLast \ 9 + 1)
     End Function
 
-    ''' <summary>
-    ''' Runs act and closes the message box it opens; gives back the message.
-    ''' </summary>
-    Function Answer(ByVal act As Action) As String
+    ' Runs the handler strName of frm and closes the message box it opens; gives back the message.
+    Function Answer(ByVal frm As PuzzleForm, ByVal strName As String) As String
         Dim strText As String = Nothing
         Using tim As New Timer With {.Interval = 50}
             AddHandler tim.Tick, Sub()
-                                     For Each frm As Form In Application.OpenForms
-                                         If frm.GetType().Name = "MessageBoxForm" Then strText = Reach(frm, "msgbox_text") : frm.Close() : Return
+                                     For Each frmOpen As Form In Application.OpenForms
+                                         If frmOpen.GetType().Name = "MessageBoxForm" Then strText = Reach(frmOpen, "msgbox_text") : frmOpen.Close() : Return
                                      Next
                                  End Sub
             tim.Start()
-            act()
+            Reach(frm, strName, frm, If(strName.EndsWith("MouseDown"), Nothing, EventArgs.Empty))
         End Using
         Return strText
     End Function

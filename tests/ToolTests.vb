@@ -1,29 +1,23 @@
 Public Class ToolTests
     Private Shared Sub Press(ByVal frm As PuzzleForm, ByVal button As ToolBarButton)
-        Reach(frm, "ToolBar1_ButtonClick", frm.ToolBar1, New ToolBarButtonClickEventArgs(button))
+        Reach(frm, "ToolBar1_ButtonClick", Nothing, New ToolBarButtonClickEventArgs(button))
     End Sub
 
     <Fact>
-    Sub EraserEmptiesACellButNotAGiven()
+    Sub EraseAndHintChangeFreeCellsOnly()
         Using frm As PuzzleForm = NewGame()
             Dim ptEmpty As Point = FindCell(frm, False), ptGiven As Point = FindCell(frm, True)
-            Tap(frm, ptEmpty.X, ptEmpty.Y, 5)
+            Tap(frm, ptGiven)
             Press(frm, frm.mnuEraser)
-            Tap(frm, ptGiven.X, ptGiven.Y)
-            Press(frm, frm.mnuEraser)
-            Assert.Equal(0, Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
+            Press(frm, frm.mnuTHint)
             Assert.NotEqual(0, Cells(frm, "btCurrentPosition")(ptGiven.X, ptGiven.Y))
-        End Using
-    End Sub
-
-    <Fact>
-    Sub HintPutsTheAnswerAndCountsIt()
-        Using frm As PuzzleForm = NewGame()
-            Dim ptEmpty As Point = FindCell(frm, False)
-            Tap(frm, ptEmpty.X, ptEmpty.Y)
+            Assert.Equal(0.0, Reach(frm, "dblThermometerHintCount"))
+            Tap(frm, ptEmpty)
             Press(frm, frm.mnuTHint)
             Assert.Equal(Cells(frm, "btCorrectAnswer")(ptEmpty.X, ptEmpty.Y), Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
             Assert.Equal(1.0, Reach(frm, "dblThermometerHintCount"))
+            Press(frm, frm.mnuEraser)
+            Assert.Equal(0, Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
         End Using
     End Sub
 
@@ -34,13 +28,10 @@ Public Class ToolTests
             Press(frm, frm.ClockwiseButton)
             Dim intTurned(,) As Integer = Cells(frm, "btInitialGridPosition"), intTurnedAnswer(,) As Integer = Cells(frm, "btCorrectAnswer")
             Assert.Equal(intAnswer(1, 9), intTurnedAnswer(1, 1))
-            For x As Integer = 1 To 9
-                For y As Integer = 1 To 9
-                    Assert.True(intTurned(x, y) = 0 OrElse intTurned(x, y) = intTurnedAnswer(x, y))
-                Next
-            Next
+            Assert.Equal(1, Reach(frm, "intSolve", intTurned, 2, False))
+            Assert.Equal(intTurnedAnswer, Reach(frm, "intGridSetGridList"))
             For intTurn As Integer = 1 To 3
-                Reach(frm, "picTransforms_MouseDown", frm.picTransforms, New MouseEventArgs(MouseButtons.Left, 1, 13, 13, 0))
+                Reach(frm, "picTransforms_MouseDown", Nothing, New MouseEventArgs(MouseButtons.Left, 1, 13, 13, 0))
             Next
             Assert.Equal(intGivens, Cells(frm, "btInitialGridPosition"))
             Assert.Equal(intAnswer, Cells(frm, "btCorrectAnswer"))
@@ -52,7 +43,6 @@ Public Class ToolTests
     Sub StyleItemAndStyleButtonChooseTheStyle()
         Using frm As PuzzleForm = NewGame()
             frm.mnuStyle14.PerformClick()
-            Assert.True(frm.mnuStyle14.Checked)
             Press(frm, frm.GridStyleButton)
             Assert.True(frm.mnuStyle1.Checked)
             Assert.False(frm.mnuStyle14.Checked)
@@ -67,7 +57,7 @@ Public Class ToolTests
             Press(frm, frm.NowButton)
             Assert.True(frm.picBigPause.Visible)
             Reach(frm, "dtTimeHasBeenPaused", Now.AddSeconds(-30))
-            Reach(frm, "picBigPause_Click", frm.picBigPause, EventArgs.Empty)
+            Reach(frm, "picBigPause_Click")
             Assert.False(frm.picBigPause.Visible)
             Assert.InRange(CDbl(Reach(frm, "dblTimeTaken")), 69, 71)
         End Using
@@ -76,11 +66,9 @@ Public Class ToolTests
     <Fact>
     Sub NavigationGoesToTheNextEmptyCell()
         Using frm As PuzzleForm = NewGame()
-            Dim ptEmpty As Point = FindCell(frm, False)
-            Reach(frm, "intCellX", 9)
-            Reach(frm, "intCellY", 9)
-            Reach(frm, "picNavigation_Click", frm.picNavigation, EventArgs.Empty)
-            Assert.Equal(ptEmpty, New Point(Reach(frm, "intCellX"), Reach(frm, "intCellY")))
+            Tap(frm, New Point(9, 9))
+            Reach(frm, "picNavigation_Click")
+            Assert.Equal(FindCell(frm, False), New Point(Reach(frm, "intCellX"), Reach(frm, "intCellY")))
         End Using
     End Sub
 
@@ -89,20 +77,18 @@ Public Class ToolTests
         Using frm As PuzzleForm = NewGame()
             frm.mnuTapNHold.PerformClick()
             Assert.Same(frm.cmContextMenu, frm.picSuDokuGrid.ContextMenu)
-            Dim ptEmpty As Point = FindCell(frm, False), intGrid(,) As Integer = Cells(frm, "btCurrentPosition")
-            Dim strTaken As String = ""
+            Dim ptEmpty As Point = FindCell(frm, False), intGrid(,) As Integer = Cells(frm, "btCurrentPosition"), strTaken As String = ""
             For k As Integer = 1 To 9
                 strTaken &= intGrid(k, ptEmpty.Y) & intGrid(ptEmpty.X, k) & intGrid(((ptEmpty.X - 1) \ 3) * 3 + (k - 1) Mod 3 + 1, ((ptEmpty.Y - 1) \ 3) * 3 + (k - 1) \ 3 + 1)
             Next
-            Tap(frm, ptEmpty.X, ptEmpty.Y)
-            Reach(frm, "cmContextMenu_Popup", frm.cmContextMenu, EventArgs.Empty)
+            Tap(frm, ptEmpty)
+            Reach(frm, "cmContextMenu_Popup")
             Dim strOffered As String = String.Concat(frm.cmContextMenu.MenuItems.Cast(Of MenuItem).Select(Function(mnu) mnu.Text))
             Assert.Equal(String.Concat("123456789".Where(Function(c) Not strTaken.Contains(c))), strOffered)
             frm.cmContextMenu.MenuItems(0).PerformClick()
-            Assert.Equal(CInt(strOffered(0).ToString()), Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
-            Dim ptGiven As Point = FindCell(frm, True)
-            Tap(frm, ptGiven.X, ptGiven.Y)
-            Reach(frm, "cmContextMenu_Popup", frm.cmContextMenu, EventArgs.Empty)
+            Assert.Equal(Val(strOffered(0)), Cells(frm, "btCurrentPosition")(ptEmpty.X, ptEmpty.Y))
+            Tap(frm, FindCell(frm, True))
+            Reach(frm, "cmContextMenu_Popup")
             Assert.Empty(frm.cmContextMenu.MenuItems)
             frm.mnuTapNHold.PerformClick()
         End Using

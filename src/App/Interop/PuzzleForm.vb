@@ -457,9 +457,7 @@ Partial Public Class PuzzleForm
 
 #Region " Game "
 
-    ''' <summary>
-    ''' Reads the saved options and level, prepares the drawing bitmaps and starts a new puzzle.
-    ''' </summary>
+    ' Reads the saved options and level, prepares the drawing bitmaps and starts a new puzzle.
     Private Sub PuzzleForm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
         Randomize()
         For Each pic As PictureBox In New PictureBox() {picSuDokuGrid, picBigPause, picSplash, picNewKeypad, picTransforms, picNavigation, picInfo}
@@ -525,9 +523,7 @@ Partial Public Class PuzzleForm
         SetLevel(6)
     End Sub
 
-    ''' <summary>
-    ''' Sets the level (1 Simple to 6 SuDoku Master), saves it and starts a new puzzle at it.
-    ''' </summary>
+    ' Sets the level (1 Simple to 6 SuDoku Master), saves it and starts a new puzzle at it.
     Private Sub SetLevel(ByVal intLevel As Integer)
         intPuzzelTypeSlection = intLevel
         strPuzzleType = New String() {"Simple", "Easy", "Medium", str_mnuHard, str_mnuVeryHard, "SuDoku Master"}(intLevel - 1)
@@ -536,10 +532,8 @@ Partial Public Class PuzzleForm
         mnuNEW_Click(Nothing, Nothing)
     End Sub
 
-    ''' <summary>
-    ''' The one settings save, under the application name SuDoku: the level, grid style, transform
-    ''' every option of fac_complete, the total points, the puzzles solved and the best and worst times.
-    ''' </summary>
+    ' The one settings save, under the application name SuDoku: the level, grid style, transform,
+    ' every option of fac_complete, the total points, the puzzles solved and the best and worst times.
     Private Sub SaveSettings()
         strPuzzleTypeHeldInRegistry = CStr(intPuzzelTypeSlection)
         strGridStyleHeldInRegistry = CStr(intSelectedGridStyle)
@@ -557,10 +551,8 @@ Partial Public Class PuzzleForm
         SaveSetting("SuDoku", "Score", "WorstTime", strWorstScore)
     End Sub
 
-    ''' <summary>
-    ''' Shows the please-wait message on picSplash; timRandom_Tick then builds the puzzle, so the
-    ''' message paints first.
-    ''' </summary>
+    ' Shows the please-wait message on picSplash; timRandom_Tick then builds the puzzle, so the
+    ' message paints first.
     Private Sub mnuNEW_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Using g As Graphics = Graphics.FromImage(picSplash.Image)
             g.Clear(Color.White)
@@ -572,20 +564,13 @@ Partial Public Class PuzzleForm
         timRandom.Start()
     End Sub
 
-    ''' <summary>
-    ''' Builds a new puzzle: a random full grid, then cells emptied in random order, each only while
-    ''' the puzzle keeps exactly one solution, until the level's share of the cells is empty.
-    ''' </summary>
+    ' Builds a new puzzle: a random full grid, then cells emptied in random order, each only while
+    ' the puzzle keeps exactly one solution, until the level's share of the cells is empty.
     Private Sub timRandom_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         timRandom.Stop()
         Using New JalveVex.SuDoku.GoFreeze(True, Me)
             intSolve(New Integer(9, 9) {}, 1, True)
-            Dim intGrid(,) As Integer = intGridSetGridList.Clone()
-            For intX As Integer = 1 To 9
-                For intY As Integer = 1 To 9
-                    btCorrectAnswer(intX, intY) = intGrid(intX, intY)
-                Next
-            Next
+            Dim intAnswer(,) As Integer = intGridSetGridList, intGrid(,) As Integer = intAnswer.Clone()
             Dim intEmpty As Integer = 0
             For Each intCell As Integer In Enumerable.Range(0, intNumberOfCells).OrderBy(Function(c) Rnd())
                 If intEmpty >= dblPercentageDifficulty * intNumberOfCells Then Exit For
@@ -593,18 +578,17 @@ Partial Public Class PuzzleForm
                 intGrid(intX, intY) = 0
                 If intSolve(intGrid, 2) = 1 Then intEmpty += 1 Else intGrid(intX, intY) = intDigit
             Next
-            StartPuzzle(intGrid)
+            StartPuzzle(intGrid, intAnswer)
         End Using
     End Sub
 
-    ''' <summary>
-    ''' Starts play with intGrid as the givens (btCorrectAnswer already holds the answer).
-    ''' </summary>
-    Private Sub StartPuzzle(ByVal intGrid(,) As Integer)
+    ' Starts play with intGrid as the givens and intAnswer as the answer.
+    Private Sub StartPuzzle(ByVal intGrid(,) As Integer, ByVal intAnswer(,) As Integer)
         btInitialGridPosition = intGrid.Clone()
         For intX As Integer = 1 To 9
             For intY As Integer = 1 To 9
                 btCurrentPosition(intX, intY, 0) = intGrid(intX, intY)
+                btCorrectAnswer(intX, intY) = intAnswer(intX, intY)
             Next
         Next
         bln_SolvedAllCells = False
@@ -618,11 +602,9 @@ Partial Public Class PuzzleForm
         DrawGrid()
     End Sub
 
-    ''' <summary>
-    ''' The one solver: counts the solutions of intGrid (0 for an empty cell, 1 to 9 for x and y),
-    ''' stopping at intStopAt, digits tried in random order when blnRandomOrder is set. A solution
-    ''' found is left in intGridSetGridList; intGrid is given back as it came.
-    ''' </summary>
+    ' The one solver: counts the solutions of intGrid (0 for an empty cell, 1 to 9 for x and y),
+    ' stopping at intStopAt, digits tried in random order when blnRandomOrder is set. A solution
+    ' found is left in intGridSetGridList; intGrid is given back as it came.
     Private Function intSolve(ByVal intGrid(,) As Integer, ByVal intStopAt As Integer, Optional ByVal blnRandomOrder As Boolean = False) As Integer
         ' The empty cell with the fewest digits that fit is tried next.
         Dim intBestX, intBestY As Integer, intBest As Integer = 10
@@ -655,9 +637,7 @@ Partial Public Class PuzzleForm
         Return intFound
     End Function
 
-    ''' <summary>
-    ''' A digit fits a cell when no other cell of its row, column or 3 x 3 box holds it.
-    ''' </summary>
+    ' A digit fits a cell when no other cell of its row, column or 3 x 3 box holds it.
     Private Function blnDigitFits(ByVal intGrid(,) As Integer, ByVal intX As Integer, ByVal intY As Integer, ByVal intDigit As Integer) As Boolean
         For intK As Integer = 1 To 9
             Dim intBoxX As Integer = ((intX - 1) \ 3) * 3 + (intK - 1) Mod 3 + 1, intBoxY As Integer = ((intY - 1) \ 3) * 3 + (intK - 1) \ 3 + 1
@@ -667,9 +647,7 @@ Partial Public Class PuzzleForm
         Return True
     End Function
 
-    ''' <summary>
-    ''' The player's grid as it stands, for the solver.
-    ''' </summary>
+    ' The player's grid as it stands, for the solver.
     Private Function intCurrentGrid() As Integer(,)
         Dim intGrid(9, 9) As Integer
         For intX As Integer = 1 To 9
@@ -680,10 +658,8 @@ Partial Public Class PuzzleForm
         Return intGrid
     End Function
 
-    ''' <summary>
-    ''' Draws the grid from the arrays: the style's colours, givens in black and the player's digits
-    ''' in blue, the selected cell highlighted while the highlight is on.
-    ''' </summary>
+    ' Draws the grid from the arrays: the style's colours, givens in black and the player's digits
+    ' in blue, the selected cell highlighted while the highlight is on.
     Private Sub DrawGrid()
         Using g As Graphics = Graphics.FromImage(picSuDokuGrid.Image), br_Shade As New SolidBrush(clrForeground)
             g.Clear(clrBackground)
@@ -718,18 +694,14 @@ Partial Public Class PuzzleForm
         EnterDigit(Math.Min(e.X \ 26 + 1, 9))
     End Sub
 
-    ''' <summary>
-    ''' The one cell entry: puts intDigit (0 empties) into the selected cell unless it holds a given,
-    ''' then checks whether the puzzle is solved.
-    ''' </summary>
+    ' The one cell entry: puts intDigit (0 empties) into the selected cell unless it holds a given,
+    ' then checks whether the puzzle is solved.
     Private Sub EnterDigit(ByVal intDigit As Integer)
         If btInitialGridPosition(intCellX, intCellY) = 0 Then btCurrentPosition(intCellX, intCellY, 0) = intDigit
         CheckSolved()
     End Sub
 
-    ''' <summary>
-    ''' While play is checked, a grid that matches btCorrectAnswer in every cell is solved.
-    ''' </summary>
+    ' While play is checked, a grid that matches btCorrectAnswer in every cell is solved.
     Private Sub CheckSolved()
         DrawGrid()
         If Not bln_AutoCheck Then Return
@@ -760,9 +732,7 @@ Partial Public Class PuzzleForm
         MessageBox.Show("Solved in " & strTimeTaken(dblThermometerTime) & ". Points earned: " & dblPoints, "SuDoku")
     End Sub
 
-    ''' <summary>
-    ''' Seconds as m:ss.
-    ''' </summary>
+    ' Seconds as m:ss.
     Private Function strTimeTaken(ByVal dblSeconds As Double) As String
         Return String.Format("{0}:{1:00}", Int(dblSeconds / 60), Int(dblSeconds) Mod 60)
     End Function
@@ -808,9 +778,7 @@ Partial Public Class PuzzleForm
         PauseGame()
     End Sub
 
-    ''' <summary>
-    ''' Stops the clock and covers the grid with picBigPause until it is tapped.
-    ''' </summary>
+    ' Stops the clock and covers the grid with picBigPause until it is tapped.
     Private Sub PauseGame()
         timSnore.Stop()
         If picBigPause.Visible Then Return
@@ -826,9 +794,7 @@ Partial Public Class PuzzleForm
         timSnore.Start()
     End Sub
 
-    ''' <summary>
-    ''' Seconds played since dtTimeStarted, the paused spans left out; fixed once solved.
-    ''' </summary>
+    ' Seconds played since dtTimeStarted, the paused spans left out; fixed once solved.
     Private Function dblTimeTaken() As Double
         If bln_SolvedAllCells Then Return dblThermometerTime
         Return (If(picBigPause.Visible, dtTimeHasBeenPaused, Now) - dtTimeStarted).TotalSeconds - intTimeBeenPaused
@@ -894,10 +860,8 @@ Partial Public Class PuzzleForm
         SetGridStyle(14)
     End Sub
 
-    ''' <summary>
-    ''' Chooses grid style intStyle (1 to 14), a pair of colours from the table: the background and
-    ''' the shading of alternate 3 x 3 boxes.
-    ''' </summary>
+    ' Chooses grid style intStyle (1 to 14), a pair of colours from the table: the background and
+    ' the shading of alternate 3 x 3 boxes.
     Private Sub SetGridStyle(ByVal intStyle As Integer)
         Dim clrStyles() As Color = {Color.White, Color.LightGray, Color.White, Color.LightBlue, Color.White, Color.LightGreen, _
             Color.White, Color.MistyRose, Color.Ivory, Color.Khaki, Color.Honeydew, Color.PaleGreen, Color.AliceBlue, Color.LightSteelBlue, _
@@ -913,9 +877,7 @@ Partial Public Class PuzzleForm
         DrawGrid()
     End Sub
 
-    ''' <summary>
-    ''' Draws the strip of the 8 transforms, the selected one highlighted.
-    ''' </summary>
+    ' Draws the strip of the 8 transforms, the selected one highlighted.
     Private Sub DrawTransforms()
         Using g As Graphics = Graphics.FromImage(picTransforms.Image)
             g.Clear(Color.White)
@@ -936,12 +898,10 @@ Partial Public Class PuzzleForm
         TransformPuzzle(intSelectedTransform)
     End Sub
 
-    ''' <summary>
-    ''' The one transform routine: applies transform intTransform (1 quarter turn clockwise, 2 half
-    ''' turn, 3 quarter turn anticlockwise, 4 and 5 mirrors left to right and top to bottom, 6 and 7
-    ''' mirrors on the diagonals, 8 each digit d to 10 - d) to the givens, the player's digits and the
-    ''' answer, so that the puzzle stays the same puzzle.
-    ''' </summary>
+    ' The one transform routine: applies transform intTransform (1 quarter turn clockwise, 2 half
+    ' turn, 3 quarter turn anticlockwise, 4 and 5 mirrors left to right and top to bottom, 6 and 7
+    ' mirrors on the diagonals, 8 each digit d to 10 - d) to the givens, the player's digits and the
+    ' answer, so that the puzzle stays the same puzzle.
     Private Sub TransformPuzzle(ByVal intTransform As Integer)
         Dim intGivens(,) As Integer = btInitialGridPosition.Clone(), intCurrent(,) As Integer = intCurrentGrid(), btAnswer(,) As Byte = btCorrectAnswer.Clone()
         Dim Mapped = Function(intDigit As Integer) If(intTransform = 8 AndAlso intDigit > 0, 10 - intDigit, intDigit)
@@ -981,10 +941,8 @@ Partial Public Class PuzzleForm
         SaveSettings()
     End Sub
 
-    ''' <summary>
-    ''' Shows the options: each item's check, the tap-and-hold menu on the grid while it is on, and
-    ''' picInfo.
-    ''' </summary>
+    ' Shows the options: each item's check, the tap-and-hold menu on the grid while it is on, and
+    ' picInfo.
     Private Sub ShowOptions()
         mnuTapNHold.Checked = fac_complete.TapAndHold
         mnuShowTimer.Checked = fac_complete.ShowTimer
@@ -993,9 +951,7 @@ Partial Public Class PuzzleForm
         timRefreshGrid_Tick(Nothing, Nothing)
     End Sub
 
-    ''' <summary>
-    ''' Fills the tap-and-hold menu with the digits that may still go in the selected cell.
-    ''' </summary>
+    ' Fills the tap-and-hold menu with the digits that may still go in the selected cell.
     Private Sub cmContextMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
         cmContextMenu.MenuItems.Clear()
         If btInitialGridPosition(intCellX, intCellY) > 0 Then Return
@@ -1026,10 +982,8 @@ Partial Public Class PuzzleForm
         SaveSettings()
     End Sub
 
-    ''' <summary>
-    ''' Redraws picInfo: the time taken while the timer is shown, and while the score is, the rating
-    ''' bar filled in proportion to the total against one million points.
-    ''' </summary>
+    ' Redraws picInfo: the time taken while the timer is shown, and while the score is, the rating
+    ' bar filled in proportion to the total against one million points.
     Private Sub timRefreshGrid_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
         dblProportionOfOneMillion = Math.Min(dblThermometerPoints / dblOneMillionPoints, 1)
         Using g As Graphics = Graphics.FromImage(picInfo.Image)
@@ -1057,21 +1011,78 @@ Partial Public Class PuzzleForm
 
 #End Region
 
+#Region " Own SuDoku and export "
+
+    Private Sub mnuEnterNewSuDoku_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        EnterOwnSuDoku(True)
+    End Sub
+
+    Private Sub btnEnterOwnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        EnterOwnSuDoku(False)
+    End Sub
+
+    ' Entering (blnEnter) keeps the puzzle in play in btCurrentPosition's layers 1 to 3 and empties
+    ' the grid, so that the keypad enters givens; Cancel puts the kept puzzle back as it was.
+    Private Sub EnterOwnSuDoku(ByVal blnEnter As Boolean)
+        For intX As Integer = 1 To 9
+            For intY As Integer = 1 To 9
+                If blnEnter Then
+                    btCurrentPosition(intX, intY, 1) = btCurrentPosition(intX, intY, 0)
+                    btCurrentPosition(intX, intY, 2) = btInitialGridPosition(intX, intY)
+                    btCurrentPosition(intX, intY, 3) = btCorrectAnswer(intX, intY)
+                End If
+                btCurrentPosition(intX, intY, 0) = If(blnEnter, 0, btCurrentPosition(intX, intY, 1))
+                btInitialGridPosition(intX, intY) = If(blnEnter, 0, btCurrentPosition(intX, intY, 2))
+                btCorrectAnswer(intX, intY) = If(blnEnter, 0, btCurrentPosition(intX, intY, 3))
+            Next
+        Next
+        bln_AutoCheck = Not blnEnter AndAlso Not bln_SolvedAllCells
+        btnEnterOwnOk.Visible = blnEnter
+        btnEnterOwnCancel.Visible = blnEnter
+        DrawGrid()
+    End Sub
+
+    Private Sub btnEnterOwnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Select Case intSolve(intCurrentGrid(), 2)
+            Case 0
+                MessageBox.Show("This SuDoku has no solution.", "SuDoku")
+            Case 2
+                MessageBox.Show("This SuDoku has more than one solution.", "SuDoku")
+            Case Else
+                btnEnterOwnOk.Visible = False
+                btnEnterOwnCancel.Visible = False
+                StartPuzzle(intCurrentGrid(), intGridSetGridList)
+        End Select
+    End Sub
+
+    ' Writes the puzzle and its solution to SuDoku.txt in the documents folder: nine lines of nine
+    ' comma-delimited digits each, 0 for an empty cell, with an empty line between.
+    Private Sub mnuExportTextFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        strExportCommaDelimateTextUnsolved = ""
+        strExportCommaDelimateTextSolved = ""
+        For intY As Integer = 1 To 9
+            For intX As Integer = 1 To 9
+                Dim strEnd As String = If(intX < 9, ",", vbCrLf)
+                strExportCommaDelimateTextUnsolved &= btInitialGridPosition(intX, intY) & strEnd
+                strExportCommaDelimateTextSolved &= btCorrectAnswer(intX, intY) & strEnd
+            Next
+        Next
+        Dim strPath As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Personal), "SuDoku.txt")
+        File.WriteAllText(strPath, strExportCommaDelimateTextUnsolved & vbCrLf & strExportCommaDelimateTextSolved)
+        MessageBox.Show("The puzzle and its solution are written to " & strPath, "SuDoku")
+    End Sub
+
+#End Region
+
 #Region " Until their issues land "
+
+    Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    End Sub
 
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub HelpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub btnEnterOwnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub btnEnterOwnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -1081,12 +1092,6 @@ Partial Public Class PuzzleForm
     End Sub
 
     Private Sub mnuCredits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuEnterNewSuDoku_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuExportTextFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
     Private Sub mnuGridClickSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)

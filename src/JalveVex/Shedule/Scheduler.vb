@@ -1,7 +1,5 @@
 Namespace JalveVex.Shedule
-''' <summary>
-''' Work that the scheduler runs at the times it is set up for.
-''' </summary>
+' Work that the scheduler runs at the times it is set up for.
 Public Interface IScheduledItem
    Sub process_time(ByVal t As Date)
 End Interface
@@ -9,10 +7,8 @@ End Interface
 Public Module Scheduler
    Private m_Timers As New Dictionary(Of String, Timer)
    
-   ''' <summary>
-   ''' Calls item.process_time(Now) every intervalSeconds seconds, on a Windows Forms timer of the
-   ''' calling thread, until remove_scheduler(key).
-   ''' </summary>
+   ' Calls item.process_time(Now) every intervalSeconds seconds, on a Windows Forms timer of the
+   ' calling thread, until remove_scheduler(key).
    Public Sub setup_scheduler(ByVal key As String, ByVal intervalSeconds As Integer, ByVal item As IScheduledItem)
       remove_scheduler(key)
       Dim tim As New Timer With {.Interval = intervalSeconds * 1000}
