@@ -488,6 +488,7 @@ Partial Public Class PuzzleForm
             If fld.FieldType Is GetType(Boolean) Then fld.SetValue(objOptions, CBool(GetSetting("SuDoku", "Options", fld.Name, "False")))
         Next
         fac_complete = objOptions
+        bln_SoundOnOrOff = fac_complete.SoundsEnabled
         mnuColorCodeGameScore.Checked = CBool(GetSetting("SuDoku", "Options", "ColorCodeGameScore", "False"))
         dblThermometerPoints = CDbl(GetSetting("SuDoku", "Score", "Points", "0"))
         intHypotenuseThermoterSolvedPuzzles = CDbl(GetSetting("SuDoku", "Score", "Solved", "0"))
@@ -947,6 +948,13 @@ Partial Public Class PuzzleForm
         mnuTapNHold.Checked = fac_complete.TapAndHold
         mnuShowTimer.Checked = fac_complete.ShowTimer
         mnuShowScoreAndRating.Checked = fac_complete.ShowScore
+        mnuSoundsOnOrOff.Checked = fac_complete.SoundsEnabled
+        mnuStartupSound.Checked = fac_complete.StartupSound
+        mnuCloseSound.Checked = fac_complete.CloseSound
+        mnuTransformSound.Checked = fac_complete.MoveSound
+        mnuGridClickSound.Checked = fac_complete.GridSound
+        mnuHintSound.Checked = fac_complete.HintSound
+        mnuUndoSound.Checked = fac_complete.UndoSound
         picSuDokuGrid.ContextMenu = If(fac_complete.TapAndHold, cmContextMenu, Nothing)
         timRefreshGrid_Tick(Nothing, Nothing)
     End Sub
@@ -1074,63 +1082,110 @@ Partial Public Class PuzzleForm
 
 #End Region
 
-#Region " Until their issues land "
-
-    Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub HelpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuCloseSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuCredits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuGridClickSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuHelpMain_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuHelpMain_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuHintSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuOtherTitles_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
-    Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
+#Region " Options, help and registration "
 
     Private Sub mnuSoundsOnOrOff_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        bln_SoundOnOrOff = Not bln_SoundOnOrOff
+        fac_complete.SoundsEnabled = bln_SoundOnOrOff
+        ShowOptions()
+        SaveSettings()
     End Sub
 
     Private Sub mnuStartupSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.StartupSound = Not fac_complete.StartupSound
+        ShowOptions()
+        SaveSettings()
     End Sub
 
-    Private Sub mnuTools_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mnuCloseSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.CloseSound = Not fac_complete.CloseSound
+        ShowOptions()
+        SaveSettings()
     End Sub
 
-    Private Sub mnuTools_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
-    End Sub
-
+    ' GameOptions holds no transform sound of its own: a transform moves the digits.
     Private Sub mnuTransformSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.MoveSound = Not fac_complete.MoveSound
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    Private Sub mnuGridClickSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.GridSound = Not fac_complete.GridSound
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    Private Sub mnuHintSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.HintSound = Not fac_complete.HintSound
+        ShowOptions()
+        SaveSettings()
     End Sub
 
     Private Sub mnuUndoSound_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fac_complete.UndoSound = Not fac_complete.UndoSound
+        ShowOptions()
+        SaveSettings()
+    End Sub
+
+    Private Sub mnuTools_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        mnuTools_Popup(sender, e)
+    End Sub
+
+    Private Sub mnuTools_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim mnuLevels() As MenuItem = {mnuSimple, mnuEasy, mnuMedium, mnuHard, mnuVeryHard, mnuSuDokuMaster}
+        For Each mnu As MenuItem In mnuLevels
+            mnu.Checked = Array.IndexOf(mnuLevels, mnu) = intPuzzelTypeSlection - 1
+        Next
+    End Sub
+
+    Private Sub mnuHelpMain_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        mnuHelpMain_Popup(sender, e)
+    End Sub
+
+    Private Sub mnuHelpMain_Popup(ByVal sender As Object, ByVal e As System.EventArgs)
+        mnuRegister.Enabled = Not bln_IsOrIsNotRegistered
+    End Sub
+
+    Private Sub HelpMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MessageBox.Show("Tap a cell, then a digit on the keypad. Every row, column and 3 x 3 box must hold the digits 1 to 9 once. Tools chooses the level; New starts a puzzle.", "SuDoku")
+    End Sub
+
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MessageBox.Show(My.Application.Info.Title & " " & My.Application.Info.Version.ToString() & If(bln_IsOrIsNotRegistered, "", vbCrLf & "Unregistered"), "SuDoku")
+    End Sub
+
+    Private Sub mnuCredits_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MessageBox.Show("Every puzzle is built on the device by the program's own generator.", "SuDoku")
+    End Sub
+
+    Private Sub mnuOtherTitles_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        MessageBox.Show("No other titles are installed.", "SuDoku")
+    End Sub
+
+    Private Sub mnuRegister_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        lblSerial.Text = Environment.MachineName
+        fraRegister.Visible = True
+        fraRegister.BringToFront()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        fraRegister.Visible = False
     End Sub
 
     Private Sub txtRegistrationCode_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+        txtRegistrationCode.SelectAll()
+    End Sub
+
+    ' The program holds no key scheme: every code is refused, and the tries run out.
+    Private Sub btnRegisterOK_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If txtRegistrationCode.Text.Trim() = "" Then
+            MessageBox.Show("Please enter the registration code.", "SuDoku")
+            Return
+        End If
+        intTriesLeft -= 1
+        btnRegisterOK.Enabled = intTriesLeft > 0
+        MessageBox.Show("The registration code is not valid. Tries left: " & intTriesLeft, "SuDoku")
     End Sub
 
 #End Region
