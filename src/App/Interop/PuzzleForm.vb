@@ -598,6 +598,7 @@ Partial Public Class PuzzleForm
         dtTimeStarted = Now
         intTimeBeenPaused = 0
         picBigPause.Visible = False
+        timSnore.Stop()
         timSnore.Start()
         picSplash.Visible = False
         DrawGrid()
