@@ -37,6 +37,7 @@ Public Class OwnPuzzleTests
             Dim intKept = strArrays.Select(Function(str) Cells(frm, str)).ToList()
             frm.mnuEnterNewSuDoku.PerformClick()
             Tap(frm, New Point(1, 1), 7)
+            frm.mnuEnterNewSuDoku.PerformClick()
             Reach(frm, "btnEnterOwnCancel_Click")
             Assert.Equal(intKept, strArrays.Select(Function(str) Cells(frm, str)).ToList())
         End Using

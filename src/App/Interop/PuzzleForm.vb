@@ -1031,11 +1031,12 @@ Partial Public Class PuzzleForm
     End Sub
 
     ' Entering (blnEnter) keeps the puzzle in play in btCurrentPosition's layers 1 to 3 and empties
-    ' the grid, so that the keypad enters givens; Cancel puts the kept puzzle back as it was.
+    ' the grid, so that the keypad enters givens; Cancel puts the kept puzzle back as it was. Entering
+    ' again while entering empties the grid and leaves the kept puzzle as it is.
     Private Sub EnterOwnSuDoku(ByVal blnEnter As Boolean)
         For intX As Integer = 1 To 9
             For intY As Integer = 1 To 9
-                If blnEnter Then
+                If blnEnter AndAlso Not btnEnterOwnOk.Visible Then
                     btCurrentPosition(intX, intY, 1) = btCurrentPosition(intX, intY, 0)
                     btCurrentPosition(intX, intY, 2) = btInitialGridPosition(intX, intY)
                     btCurrentPosition(intX, intY, 3) = btCorrectAnswer(intX, intY)
