@@ -921,8 +921,8 @@ Partial Public Class PuzzleForm
     End Sub
 
     Private Sub picNavigation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-        For intStep As Integer = 1 To 81
-            Dim intCell As Integer = ((intCellY - 1) * 9 + intCellX - 1 + intStep) Mod 81
+        For intStep As Integer = 1 To intNumberOfCells
+            Dim intCell As Integer = ((intCellY - 1) * 9 + intCellX - 1 + intStep) Mod intNumberOfCells
             If btCurrentPosition(intCell Mod 9 + 1, intCell \ 9 + 1, 0) = 0 Then
                 intCellX = intCell Mod 9 + 1
                 intCellY = intCell \ 9 + 1
